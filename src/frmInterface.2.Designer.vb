@@ -1,0 +1,57 @@
+Partial Class frmInterface
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtFalhaRede As Power_NT.ctrTextBoxString
+    Friend WithEvents txtRedeOk As Power_NT.ctrTextBoxString
+    Friend WithEvents txtFalhaComunicacao As Power_NT.ctrTextBoxString
+    Friend WithEvents txtComunicacaoOk As Power_NT.ctrTextBoxString
+    Friend WithEvents labAnormalidade As System.Windows.Forms.Label
+    Friend WithEvents labBypass As System.Windows.Forms.Label
+    Friend WithEvents labRetornoTeste As System.Windows.Forms.Label
+    Friend WithEvents labTesteSolicitado As System.Windows.Forms.Label
+    Friend WithEvents labRetornoSistema As System.Windows.Forms.Label
+    Friend WithEvents labHibernacaoSistema As System.Windows.Forms.Label
+    Friend WithEvents labDesligamentoSistema As System.Windows.Forms.Label
+    Friend WithEvents labBateriaBaixa As System.Windows.Forms.Label
+    Friend WithEvents labBateriaOk As System.Windows.Forms.Label
+    Friend WithEvents labFalhaRede As System.Windows.Forms.Label
+    Friend WithEvents labRedeOk As System.Windows.Forms.Label
+    Friend WithEvents labFalhaComunicacao As System.Windows.Forms.Label
+    Friend WithEvents labComunicacaoOk As System.Windows.Forms.Label
+    Friend WithEvents btnMensagensAplicar As System.Windows.Forms.Button
+    Friend WithEvents grpTipoComunicacao As System.Windows.Forms.GroupBox
+    Friend WithEvents txtDeslBateriaBaixaSeg As Power_NT.ctrTextBoxLong
+    Friend WithEvents txtDeslBateriaBaixaMin As Power_NT.ctrTextBoxLong
+    Friend WithEvents txtDeslFalhaRedeMin As Power_NT.ctrTextBoxLong
+    Friend WithEvents txtDeslFalhaRedeH As Power_NT.ctrTextBoxLong
+    Friend WithEvents txtPortaSerial As Power_NT.ctrTextBoxLong
+    Friend WithEvents labDeslNobreak As System.Windows.Forms.Label
+    Friend WithEvents labDeslBateriaBaixa As System.Windows.Forms.Label
+    Friend WithEvents labDeslFalhaRede As System.Windows.Forms.Label
+    Friend WithEvents labPortaSerial As System.Windows.Forms.Label
+    Friend WithEvents labDeslBateriaBaixaSeg As System.Windows.Forms.Label
+    Friend WithEvents labDeslBateriaBaixaMin As System.Windows.Forms.Label
+    Friend WithEvents labDeslFalhaRedeMin As System.Windows.Forms.Label
+    Friend WithEvents labDeslFalhaRedeH As System.Windows.Forms.Label
+    Friend WithEvents labDeslNobreakMin As System.Windows.Forms.Label
+    Friend WithEvents txtDeslNobreak As Power_NT.ctrTextBoxLong
+    Friend WithEvents chkDesligarNobreak As Power_NT.ctrCheckBox
+    Friend WithEvents txtComputador As Power_NT.ctrTextBoxString
+    Friend WithEvents labComputador As System.Windows.Forms.Label
+    Friend WithEvents chkEnviarMensagens As Power_NT.ctrCheckBox
+    Friend WithEvents chkAtivarEmail As Power_NT.ctrCheckBox
+    Friend WithEvents chkAutoIniciar As Power_NT.ctrCheckBox
+    Friend WithEvents grpIdioma As System.Windows.Forms.GroupBox
+    Friend WithEvents grpHibernarDesligar As System.Windows.Forms.GroupBox
+    Friend WithEvents btnConfiguracoesAplicar As System.Windows.Forms.Button
+    Friend WithEvents grpConfigEmail As System.Windows.Forms.GroupBox
+    Friend WithEvents chkAutenticacao As Power_NT.ctrCheckBox
+    Friend WithEvents labSenha As System.Windows.Forms.Label
+    Friend WithEvents labConta As System.Windows.Forms.Label
+    Friend WithEvents txtSenha As Power_NT.ctrTextBoxString
+    Friend WithEvents txtConta As Power_NT.ctrTextBoxString
+    Friend WithEvents labServidorSMTP As System.Windows.Forms.Label
+    Friend WithEvents labCabecalho As System.Windows.Forms.Label
+    Friend WithEvents txtServidorSMTP As Power_NT.ctrTextBoxString
+    Friend WithEvents txtCabecalho As Power_NT.ctrTextBoxString
+End Class

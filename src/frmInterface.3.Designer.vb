@@ -1,0 +1,63 @@
+Partial Class frmInterface
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtDestinatario As Power_NT.ctrTextBoxString
+    Friend WithEvents txtRemetente As Power_NT.ctrTextBoxString
+    Friend WithEvents labDestinatario As System.Windows.Forms.Label
+    Friend WithEvents labRemetente As System.Windows.Forms.Label
+    Friend WithEvents pnlRelatorios As System.Windows.Forms.Panel
+    Friend WithEvents labRelatorioErro As System.Windows.Forms.Label
+    Friend WithEvents grpFiltroRelatorio As System.Windows.Forms.GroupBox
+    Friend WithEvents labRelatoriosFiltroEventos As System.Windows.Forms.Label
+    Friend WithEvents btnRelatoriosFiltroCancelar As System.Windows.Forms.Button
+    Friend WithEvents btnRelatoriosFiltroAplicar As System.Windows.Forms.Button
+    Friend WithEvents chkRelatoriosFiltroRetornoSistema As Power_NT.ctrCheckBox
+    Friend WithEvents labRelatoriosFiltroDataA As System.Windows.Forms.Label
+    Friend WithEvents labRelatoriosFiltroDataDe As System.Windows.Forms.Label
+    Friend WithEvents txtRelatoriosFiltroDataA As Power_NT.ctrTextBoxData
+    Friend WithEvents txtRelatoriosFiltroDataDe As Power_NT.ctrTextBoxData
+    Friend WithEvents chkRelatoriosFiltroDesligamentoSistema As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroHibernacaoSistema As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroRetornoTeste As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroTesteSolicitado As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroBateriaBaixa As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroBateriaOk As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroFalhaRede As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroRedeOk As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroFalhaComunicacao As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroComunicacaoOk As Power_NT.ctrCheckBox
+    Friend WithEvents chkRelatoriosFiltroData As Power_NT.ctrCheckBox
+    Friend WithEvents btnRelatoriosApagar As System.Windows.Forms.Button
+    Friend WithEvents btnRelatoriosSelecionarTudo As System.Windows.Forms.Button
+    Friend WithEvents btnRelatoriosImprimir As System.Windows.Forms.Button
+    Friend WithEvents btnRelatoriosFiltrar As System.Windows.Forms.Button
+    Friend WithEvents pnlComandos As System.Windows.Forms.Panel
+    Friend WithEvents grpBeep As System.Windows.Forms.GroupBox
+    Friend WithEvents btnLigarDesligarBeep As System.Windows.Forms.Button
+    Friend WithEvents grpTestes As System.Windows.Forms.GroupBox
+    Friend WithEvents labTesteNMin As System.Windows.Forms.Label
+    Friend WithEvents nudTestarNMin As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnCancelaTestes As System.Windows.Forms.Button
+    Friend WithEvents btnTesteNMin As System.Windows.Forms.Button
+    Friend WithEvents btnTesteBateriaBaixa As System.Windows.Forms.Button
+    Friend WithEvents btnTeste10s As System.Windows.Forms.Button
+    Friend WithEvents pnlStatus As System.Windows.Forms.Panel
+    Friend WithEvents btnDetectar As System.Windows.Forms.Button
+    Friend WithEvents labStatusDesligamento1 As System.Windows.Forms.Label
+    Friend WithEvents labStatusDesligamento As System.Windows.Forms.Label
+    Friend WithEvents labStatusBateria1 As System.Windows.Forms.Label
+    Friend WithEvents labStatusBateria As System.Windows.Forms.Label
+    Friend WithEvents labStatusRedeEletrica1 As System.Windows.Forms.Label
+    Friend WithEvents labStatusRedeEletrica As System.Windows.Forms.Label
+    Friend WithEvents labStatusConectado1 As System.Windows.Forms.Label
+    Friend WithEvents labStatusConectado As System.Windows.Forms.Label
+    Friend WithEvents pnlGraficos As System.Windows.Forms.Panel
+    Friend WithEvents grpExibir As System.Windows.Forms.GroupBox
+    Friend WithEvents grfPrincipal As Power_NT.ctrGraficos
+    Friend WithEvents pnlMedidores As System.Windows.Forms.Panel
+    Friend WithEvents gauTemperatura As Power_NT.ctrGauge
+    Friend WithEvents labTemperatura As System.Windows.Forms.Label
+    Friend WithEvents gauFrequencia As Power_NT.ctrGauge
+    Friend WithEvents labFrequencia As System.Windows.Forms.Label
+
+End Class
