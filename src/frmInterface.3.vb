@@ -18,7 +18,7 @@ Partial Public Class frmInterface
 
 #Region "Métodos Controle"
 
-    Private Sub frmInterface_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmInterface_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'atribui o valor da Coleção de ImageList das réguas à variável Public Icones
         Icones = CriaListaIcones(imlPrincipal)
@@ -75,7 +75,7 @@ Partial Public Class frmInterface
     ''' <summary>
     ''' Clears the flag set in Show, so the flag is False once the form is closing.
     ''' </summary>
-    Private Sub frmInterface_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmInterface_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         'indica que o form foi fechado
         flagFormInterfaceExiste = False
