@@ -640,8 +640,6 @@ Partial Public Class frmInterface
                 ' Reached when opening the file fails, before any record is read.
                 grdRelatorio.Visible = False
                 labRelatorioErro.Text = ObtemMensagemIdioma("msgSemRegistrosEventos", IdiomaPortugues1Spanol2English3)
-                MessageBox.Show(Excep.Message)
-                MessageBox.Show(GetPath())
                 labRelatorioErro.Visible = True
             End Try
         Else
