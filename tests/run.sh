@@ -1,0 +1,20 @@
+#!/bin/bash
+# Builds the program, the stand-ins and the tests, then runs the tests under Mono and Xvfb from
+# the tests' output folder (idiomas.txt and log.txt resolve against the working folder), with a
+# home of their own so that the settings they write stay out of the user's.
+set -e
+here=$(cd "$(dirname "$0")" && pwd)
+top=$(dirname "$here")
+"$top/stubs/build.sh"
+dotnet build "$here/PowerNT.Tests.vbproj" -nologo -v q
+runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+out="$here/bin/Debug/net48"
+state=$(mktemp -d)
+export HOME=$state POWERNT_STATE=$state
+export LD_LIBRARY_PATH="$top/stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
+export LD_PRELOAD="$top/stubs/lib/libwinapi.so${LD_PRELOAD:+:$LD_PRELOAD}"
+export PATH="$top/stubs/bin:$PATH"
+export MONO_IOMAP=all
+cd "$out"
+rm -f log.txt
+xvfb-run -a -s "-screen 0 1024x768x24" mono "$runner" PowerNT.Tests.dll -parallel none -noshadow "$@"
