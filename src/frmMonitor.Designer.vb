@@ -93,6 +93,10 @@ Partial Class frmMonitor
         Me.imlNotify.Images.SetKeyName(1, "icoNotifyNormal.ico")
         Me.imlNotify.Images.SetKeyName(2, "icoNotifyFalha.ico")
         '
+        'serPrincipal
+        '
+        Me.serPrincipal.ReadTimeout = 200
+        '
         'frmMonitor
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit

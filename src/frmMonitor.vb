@@ -234,6 +234,7 @@ Public Class frmMonitor
                             Else : ContadorQ1F = 0
                             End If
                         Else
+                            PerguntaNobreak("F")
                             TensaoEntrada = 0
                             TensaoEntrada2 = 0
                             TensaoSaida = 0

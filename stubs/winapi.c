@@ -1,13 +1,21 @@
 /* Stand-in for the Windows API that Power NT calls (hid.dll, setupapi.dll, user32.dll,
- * powrprof.dll, and kernel32 CreateFileA when LD_PRELOADed). It is not Windows: it lists only
- * the HID device that a running UPS simulator publishes, and it records shutdown and hibernate
- * requests instead of carrying them out.
+ * powrprof.dll, and kernel32 CreateFileA when LD_PRELOADed) and for a serial port's modem lines.
+ * It is not Windows: it lists only the HID device that a running UPS simulator publishes, and it
+ * records shutdown and hibernate requests instead of carrying them out.
  *
  * Files, all in $POWERNT_STATE (default: the working folder):
  *   hid-device   written by the simulator while it runs in USB mode: one line
  *                "<device path> <vendor id> <product id> <input len> <output len>" (ids in hex)
+ *   nobreak.ini  the simulator's state: the serial lines read CTS and DCD from it and write RTS
+ *                and DTR into it
  *   winapi.log   one line per ExitWindowsEx / SetSuspendState / RegisterDeviceNotification call
  */
+#define _GNU_SOURCE
+#include <dlfcn.h>
+#include <errno.h>
+#include <stdarg.h>
+#include <sys/ioctl.h>
+#include <unistd.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -109,4 +117,95 @@ int ExitWindowsEx(int flags, int reserved) {
 long SetSuspendState(long hibernate, long force, long wakeup) {
     record("SetSuspendState hibernate=%ld force=%ld disablewake=%ld", hibernate, force, wakeup);
     return 1;
+}
+
+/* ---- kernel32 CreateFileA ----
+ * Mono's FileStream accepts only handles that Mono opened itself, so the path is opened through
+ * the runtime's own System.IO.File.Open and its handle is taken over from the FileStream. */
+typedef void *(*mono_fn)();
+#define MONO(name) ((mono_fn)dlsym(RTLD_DEFAULT, #name))
+
+static void *invoke(void *method, void *obj, void **args) {
+    void *exc = NULL;
+    void *ret = MONO(mono_runtime_invoke)(method, obj, args, &exc);
+    return exc ? NULL : ret;
+}
+
+intptr_t CreateFileA(const char *path, int access, int share, void *security, int disposition, int flags, void *template) {
+    void *corlib = MONO(mono_get_corlib)();
+    if (!corlib) return -1;
+    void *file = MONO(mono_class_from_name)(corlib, "System.IO", "File");
+    void *open = MONO(mono_class_get_method_from_name)(file, "Open", 3);
+    int mode = 3; /* FileMode.Open */
+    int fileAccess = (access & 0x40000000) ? ((access & 0x80000000) ? 3 : 2) : 1; /* ReadWrite, Write, Read */
+    void *args[3] = {MONO(mono_string_new)(MONO(mono_domain_get)(), path), &mode, &fileAccess};
+    void *stream = invoke(open, NULL, args);
+    if (!stream) return -1;
+    void *handle = invoke(MONO(mono_class_get_method_from_name)(MONO(mono_object_get_class)(stream), "get_SafeFileHandle", 0), stream, NULL);
+    void *safeHandle = MONO(mono_class_from_name)(corlib, "System.Runtime.InteropServices", "SafeHandle");
+    intptr_t value = *(intptr_t *)MONO(mono_object_unbox)(invoke(MONO(mono_class_get_method_from_name)(safeHandle, "DangerousGetHandle", 0), handle, NULL));
+    void *gc = MONO(mono_class_from_name)(corlib, "System", "GC");
+    void *suppress[1] = {stream};
+    invoke(MONO(mono_class_get_method_from_name)(gc, "SuppressFinalize", 1), NULL, suppress);
+    invoke(MONO(mono_class_get_method_from_name)(safeHandle, "SetHandleAsInvalid", 0), handle, NULL);
+    return value;
+}
+
+/* ---- serial lines ----
+ * A pseudo-terminal has no modem lines, so TIOCMGET/TIOCMSET/TIOCMBIS/TIOCMBIC fail on it. For a
+ * terminal where they fail, CTS and DCD come from nobreak.ini (high while the UPS is on and has
+ * neither mains failure nor low battery), and RTS and DTR are written into it. */
+static int read_key(const char *key, int fallback) {
+    char path[1024], line[256];
+    size_t n = strlen(key);
+    int value = fallback;
+    state_path(path, sizeof path, "nobreak.ini");
+    FILE *f = fopen(path, "r");
+    if (!f) return fallback;
+    while (fgets(line, sizeof line, f))
+        if (strncmp(line, key, n) == 0 && line[n] == '=') value = atoi(line + n + 1);
+    fclose(f);
+    return value;
+}
+
+static void write_lines(int rts, int dtr) {
+    char path[1024], temp[1100], line[512];
+    if (read_key("rts", -1) == rts && read_key("dtr", -1) == dtr) return;
+    state_path(path, sizeof path, "nobreak.ini");
+    snprintf(temp, sizeof temp, "%s.lines", path);
+    FILE *in = fopen(path, "r"), *out = fopen(temp, "w");
+    if (!out) { if (in) fclose(in); return; }
+    while (in && fgets(line, sizeof line, in))
+        if (strncmp(line, "rts=", 4) != 0 && strncmp(line, "dtr=", 4) != 0) fputs(line, out);
+    fprintf(out, "rts=%d\ndtr=%d\n", rts, dtr);
+    if (in) fclose(in);
+    fclose(out);
+    rename(temp, path);
+}
+
+int ioctl(int fd, unsigned long request, ...) {
+    static int (*real)(int, unsigned long, void *);
+    va_list ap;
+    va_start(ap, request);
+    void *arg = va_arg(ap, void *);
+    va_end(ap);
+    if (!real) real = (int (*)(int, unsigned long, void *))dlsym(RTLD_NEXT, "ioctl");
+    int r = real(fd, request, arg);
+    if (r == 0 || (request != TIOCMGET && request != TIOCMSET && request != TIOCMBIS && request != TIOCMBIC) || !isatty(fd))
+        return r;
+    int lines = (read_key("rts", 0) ? TIOCM_RTS : 0) | (read_key("dtr", 0) ? TIOCM_DTR : 0);
+    int *bits = (int *)arg;
+    switch (request) {
+    case TIOCMGET:
+        if (read_key("ligado", 0) && !read_key("falha_rede", 0)) lines |= TIOCM_CTS;
+        if (read_key("ligado", 0) && !read_key("bateria_baixa", 0)) lines |= TIOCM_CAR;
+        *bits = lines;
+        return 0;
+    case TIOCMSET: lines = *bits; break;
+    case TIOCMBIS: lines |= *bits; break;
+    case TIOCMBIC: lines &= ~*bits; break;
+    }
+    write_lines((lines & TIOCM_RTS) != 0, (lines & TIOCM_DTR) != 0);
+    errno = 0;
+    return 0;
 }
