@@ -329,6 +329,7 @@ Public Class frmMonitor
             If USB0TrueSerial1Standard2 = 0 Then
 
                 vTexto = RespostaUSB
+                RespostaUSB = ""
 
                 ' RespostaUSB keeps the trailing CR that ends a USB reply. So 47 characters is a
                 ' Q1 answer (46 + CR) and 22 is an F answer (21 + CR). Left() strips the CR before

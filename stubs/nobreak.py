@@ -11,8 +11,9 @@ folder, which is the program's folder when started as the README says):
             CR), answers in input reports of 9 bytes (0, count, up to 7 characters); the device is
             published in hid-device for the Windows API stand-in, with its Vendor and Product ID
 Its readings and flags live in nobreak.ini in the same folder; edit it while it runs, or use
-"nobreak.py set key=value ...". A reading set to @ is one the UPS cannot give; ligado=0 makes the
-UPS silent. Test and beeper commands change the state; every other command than Q1 and F is kept
+"nobreak.py set key=value ...". A reading set to @ is one the UPS cannot give; ligado=0 switches
+the UPS off: a serial UPS stops answering, a Standard one drops CTS and DCD, a USB one leaves the
+bus until ligado=1. Test and beeper commands change the state; every other command than Q1 and F is kept
 in ultimo_comando.
 
   nobreak.py run serial|standard|usb [port]
@@ -89,38 +90,53 @@ def resposta(comando, estado, prazo):
 
 
 def run(modo, porta):
-    mestre, escravo = os.openpty()
-    tty.setraw(escravo)
-    caminho = os.ttyname(escravo)
     if not os.path.exists(ESTADO):
         grava()
-    if modo == "usb":
-        estado = le()
-        publicado = os.path.join(PASTA, "hid-device")
-        with open(publicado, "w") as f:
-            f.write("%s %s %s %d %d\n" % (caminho, estado["vendor_id"], estado["product_id"], ENTRADA, SAIDA))
-    else:
-        publicado = os.path.join(PASTA, "COM%d" % porta)
+    publicado = os.path.join(PASTA, "hid-device" if modo == "usb" else "COM%d" % porta)
+    pty = []
+
+    def abre():
+        mestre, escravo = os.openpty()
+        tty.setraw(escravo)
+        caminho = os.ttyname(escravo)
         if os.path.lexists(publicado):
             os.remove(publicado)
-        os.symlink(caminho, publicado)
+        if modo == "usb":
+            estado = le()
+            with open(publicado, "w") as f:
+                f.write("%s %s %s %d %d\n" % (caminho, estado["vendor_id"], estado["product_id"], ENTRADA, SAIDA))
+        else:
+            os.symlink(caminho, publicado)
+        pty[:] = [mestre, escravo]
+        print("nobreak: %s on %s (%s)" % (modo, publicado, caminho), flush=True)
+
+    def fecha():
+        if os.path.lexists(publicado):
+            os.remove(publicado)
+        for fd in pty:
+            os.close(fd)
+        pty[:] = []
 
     def sai(*_):
-        if os.path.lexists(publicado):
-            os.remove(publicado)
+        fecha()
         sys.exit(0)
     signal.signal(signal.SIGTERM, sai)
     signal.signal(signal.SIGINT, sai)
-    print("nobreak: %s on %s (%s)" % (modo, publicado, caminho), flush=True)
 
+    abre()
     recebido, prazo = b"", {}
     while True:
-        pronto, _, _ = select.select([mestre], [], [], 0.2)
+        # A USB UPS that is switched off leaves the bus: the device goes away until it is back on.
+        if modo == "usb" and (le()["ligado"] == "1") != bool(pty):
+            fecha() if pty else abre()
+            recebido = b""
+        pronto, _, _ = select.select(pty[:1], [], [], 0.2)
         fim = prazo.get("teste")
         if fim is not None and ((fim == "bateria_baixa" and le()["bateria_baixa"] == "1") or (fim != "bateria_baixa" and time.time() > fim)):
             prazo.pop("teste"); grava(teste=0)
         if not pronto:
             continue
+        mestre = pty[0]
         dados = os.read(mestre, 1024)
         if modo == "usb":
             # Each output report: report ID, count of bytes that follow, command, CR.

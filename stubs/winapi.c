@@ -123,6 +123,7 @@ long SetSuspendState(long hibernate, long force, long wakeup) {
  * Mono's FileStream accepts only handles that Mono opened itself, so the path is opened through
  * the runtime's own System.IO.File.Open and its handle is taken over from the FileStream. */
 typedef void *(*mono_fn)();
+static char hid_fds[1024];
 #define MONO(name) ((mono_fn)dlsym(RTLD_DEFAULT, #name))
 
 static void *invoke(void *method, void *obj, void **args) {
@@ -148,7 +149,25 @@ intptr_t CreateFileA(const char *path, int access, int share, void *security, in
     void *suppress[1] = {stream};
     invoke(MONO(mono_class_get_method_from_name)(gc, "SuppressFinalize", 1), NULL, suppress);
     invoke(MONO(mono_class_get_method_from_name)(safeHandle, "SetHandleAsInvalid", 0), handle, NULL);
+    if (value >= 0 && value < 1024) hid_fds[value] = 1;
     return value;
+}
+
+/* Windows fails a read from a HID device that has gone away; a pseudo-terminal whose simulator
+ * has closed it reads as end of file instead, so on the devices opened above that becomes EIO. */
+ssize_t read(int fd, void *buf, size_t count) {
+    static ssize_t (*real)(int, void *, size_t);
+    if (!real) real = (ssize_t (*)(int, void *, size_t))dlsym(RTLD_NEXT, "read");
+    ssize_t r = real(fd, buf, count);
+    if (r == 0 && count > 0 && fd >= 0 && fd < 1024 && hid_fds[fd]) { errno = EIO; return -1; }
+    return r;
+}
+
+int close(int fd) {
+    static int (*real)(int);
+    if (!real) real = (int (*)(int))dlsym(RTLD_NEXT, "close");
+    if (fd >= 0 && fd < 1024) hid_fds[fd] = 0;
+    return real(fd);
 }
 
 /* ---- serial lines ----
