@@ -15,6 +15,7 @@
 #include <errno.h>
 #include <stdarg.h>
 #include <sys/ioctl.h>
+#include <pthread.h>
 #include <unistd.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -102,11 +103,6 @@ int SetupDiGetDeviceInterfaceDetailA(void *set, SP_DEVICE_INTERFACE_DATA *data, 
 
 int SetupDiDestroyDeviceInfoList(void *set) { return 1; }
 
-/* ---- user32.dll ---- */
-void *RegisterDeviceNotificationA(void *hwnd, void *filter, int flags) {
-    record("RegisterDeviceNotification type=%ld flags=%ld", filter ? *((int32_t *)filter + 1) : 0, flags, 0);
-    return (void *)1;
-}
 
 int ExitWindowsEx(int flags, int reserved) {
     record("ExitWindowsEx flags=%ld reserved=%ld", flags, reserved, 0);
@@ -124,6 +120,7 @@ long SetSuspendState(long hibernate, long force, long wakeup) {
  * the runtime's own System.IO.File.Open and its handle is taken over from the FileStream. */
 typedef void *(*mono_fn)();
 static char hid_fds[1024];
+static char *hid_paths[1024];
 #define MONO(name) ((mono_fn)dlsym(RTLD_DEFAULT, #name))
 
 static void *invoke(void *method, void *obj, void **args) {
@@ -132,7 +129,7 @@ static void *invoke(void *method, void *obj, void **args) {
     return exc ? NULL : ret;
 }
 
-intptr_t CreateFileA(const char *path, int access, int share, void *security, int disposition, int flags, void *template) {
+static intptr_t open_through_mono(const char *path, int access) {
     void *corlib = MONO(mono_get_corlib)();
     if (!corlib) return -1;
     void *file = MONO(mono_class_from_name)(corlib, "System.IO", "File");
@@ -149,7 +146,17 @@ intptr_t CreateFileA(const char *path, int access, int share, void *security, in
     void *suppress[1] = {stream};
     invoke(MONO(mono_class_get_method_from_name)(gc, "SuppressFinalize", 1), NULL, suppress);
     invoke(MONO(mono_class_get_method_from_name)(safeHandle, "SetHandleAsInvalid", 0), handle, NULL);
-    if (value >= 0 && value < 1024) hid_fds[value] = 1;
+    if (value >= 0 && value < 1024) { hid_fds[value] = 1; free(hid_paths[value]); hid_paths[value] = strdup(path); }
+    return value;
+}
+
+/* A P/Invoke call runs in GC-safe mode; the runtime is entered again before it is called. */
+intptr_t CreateFileA(const char *path, int access, int share, void *security, int disposition, int flags, void *template) {
+    if (!path) return -1;
+    void *stack;
+    void *cookie = MONO(mono_threads_enter_gc_unsafe_region)(&stack);
+    intptr_t value = open_through_mono(path, access);
+    MONO(mono_threads_exit_gc_unsafe_region)(cookie, &stack);
     return value;
 }
 
@@ -166,7 +173,7 @@ ssize_t read(int fd, void *buf, size_t count) {
 int close(int fd) {
     static int (*real)(int);
     if (!real) real = (int (*)(int))dlsym(RTLD_NEXT, "close");
-    if (fd >= 0 && fd < 1024) hid_fds[fd] = 0;
+    if (fd >= 0 && fd < 1024) { hid_fds[fd] = 0; free(hid_paths[fd]); hid_paths[fd] = NULL; }
     return real(fd);
 }
 
@@ -227,4 +234,47 @@ int ioctl(int fd, unsigned long request, ...) {
     write_lines((lines & TIOCM_RTS) != 0, (lines & TIOCM_DTR) != 0);
     errno = 0;
     return 0;
+}
+
+/* ---- user32.dll ----
+ * RegisterDeviceNotification: when the program writes to the simulator's device after it has
+ * gone away, WM_DEVICECHANGE with DBT_DEVICEREMOVECOMPLETE and a DEV_BROADCAST_DEVICEINTERFACE
+ * that names the device is posted to the registered window through the runtime's own message
+ * queue, as Windows announces a removed device. */
+static void *notify_hwnd;
+
+static void post_removal(const char *path) {
+    size_t size = 28 + strlen(path) + 1;
+    char *filter = calloc(1, size); /* kept: the window reads it after this returns */
+    *(int32_t *)filter = (int32_t)size;
+    *(int32_t *)(filter + 4) = 5; /* DBT_DEVTYP_DEVICEINTERFACE */
+    memcpy(filter + 12, &hid_guid, sizeof hid_guid);
+    strcpy(filter + 28, path);
+    void *stack;
+    void *cookie = MONO(mono_threads_enter_gc_unsafe_region)(&stack);
+    void *xplat = MONO(mono_class_from_name)(MONO(mono_image_loaded)("System.Windows.Forms"), "System.Windows.Forms", "XplatUI");
+    int msg = 0x219; /* WM_DEVICECHANGE */
+    intptr_t event = 0x8004, lparam = (intptr_t)filter;
+    void *args[4] = {&notify_hwnd, &msg, &event, &lparam};
+    invoke(MONO(mono_class_get_method_from_name)(xplat, "PostMessage", 4), NULL, args);
+    MONO(mono_threads_exit_gc_unsafe_region)(cookie, &stack);
+}
+
+ssize_t write(int fd, const void *buf, size_t count) {
+    static ssize_t (*real)(int, const void *, size_t);
+    if (!real) real = (ssize_t (*)(int, const void *, size_t))dlsym(RTLD_NEXT, "write");
+    ssize_t r = real(fd, buf, count);
+    if (r < 0 && errno == EIO && fd >= 0 && fd < 1024 && hid_paths[fd] && notify_hwnd) {
+        post_removal(hid_paths[fd]);
+        free(hid_paths[fd]);
+        hid_paths[fd] = NULL;
+        errno = EIO;
+    }
+    return r;
+}
+
+void *RegisterDeviceNotificationA(void *hwnd, void *filter, int flags) {
+    record("RegisterDeviceNotification type=%ld flags=%ld", filter ? *((int32_t *)filter + 1) : 0, flags, 0);
+    notify_hwnd = hwnd;
+    return (void *)1;
 }

@@ -2,8 +2,8 @@ Imports System.Reflection
 Imports Microsoft.Win32
 
 ''' <summary>
-''' What the tests share: starting frmMonitor as the program does, and answering the dialogs and
-''' message boxes it opens from a timer on the test's own thread.
+''' What the tests share: starting frmMonitor as the program does, the UPS simulator of stubs/, and
+''' answering the dialogs and message boxes the program opens from a timer on the test's thread.
 ''' </summary>
 Module Apoio
 
@@ -13,9 +13,10 @@ Module Apoio
     Public UltimaMensagem As String
 
     ''' <summary>
-    ''' Starts frmMonitor with empty settings and, unless Idioma is 0, the language already chosen.
+    ''' Starts frmMonitor with empty settings but for the language (none when Idioma is 0), the
+    ''' communication type and the port.
     ''' </summary>
-    Public Function IniciaMonitor(Optional ByVal Idioma As Integer = 3) As frmMonitor
+    Public Function IniciaMonitor(Optional ByVal Idioma As Integer = 3, Optional ByVal Modo As Integer = 0, Optional ByVal Porta As Integer = 1) As frmMonitor
         Try
             DeleteSetting("Power NT")
         Catch
@@ -23,12 +24,24 @@ Module Apoio
         ' Windows always has this key; Mono's registry gets it here, as from the start script.
         Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run").Close()
         If Idioma <> 0 Then SaveSetting("Power NT", "Configuracoes", "IdiomaPortugues1Spanol2English3", Idioma)
+        SaveSetting("Power NT", "Configuracoes", "USB0TrueSerial1Standard2", Modo)
+        SaveSetting("Power NT", "Configuracoes", "PortaSerial", Porta)
         Return MostraMonitor()
     End Function
 
+    ''' <summary>
+    ''' Starts frmMonitor as a new process of the program would: the shared flags start over.
+    ''' </summary>
     Public Function MostraMonitor() As frmMonitor
         flagFormInterfaceExiste = False
         flagFechar = False
+        flagPararTimer = False
+        StatusComunicacaoOk = False : StatusLastComunicacaoOk = False : ContagemFalhaComunicacao = 0
+        StatusUtilityFail = False : StatusLastUtilityFail = False
+        StatusBateriaBaixa = False : StatusLastBateriaBaixa = False
+        StatusTesteEmProgresso = False : StatusLastTesteEmProgresso = False
+        StatusBeepLigado = False : StatusLastBeepLigado = False
+        ContagemParaDesligamento = False
         Dim Monitor As New frmMonitor
         Monitor.Show()
         Return Monitor
@@ -41,6 +54,56 @@ Module Apoio
         Monitor.Close()
         Monitor.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' Pumps the program's messages until Condicao holds or Segundos pass; returns Condicao.
+    ''' </summary>
+    Public Function Aguarda(ByVal Condicao As Func(Of Boolean), ByVal Segundos As Integer) As Boolean
+        Dim Limite = Now.AddSeconds(Segundos)
+        Do Until Condicao() OrElse Now > Limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return Condicao()
+    End Function
+
+    ''' <summary>
+    ''' Starts the UPS simulator with a fresh state in the working folder, where the program opens
+    ''' COM ports and the stand-ins look for their files, and waits until it is published.
+    ''' </summary>
+    Public Function IniciaNobreak(ByVal Modo As String, Optional ByVal Porta As Integer = 1) As Process
+        IO.File.Delete("nobreak.ini")
+        Dim Nobreak = Process.Start(New ProcessStartInfo("python3", Environment.GetEnvironmentVariable("POWERNT_STUBS") & "/nobreak.py run " & Modo & " " & Porta) With {.UseShellExecute = False})
+        Dim Publicado = If(Modo = "usb", "hid-device", "COM" & Porta)
+        Aguarda(Function() IO.File.Exists(Publicado) AndAlso IO.File.Exists("nobreak.ini"), 10)
+        Return Nobreak
+    End Function
+
+    ''' <summary>
+    ''' Stops the simulator and takes away what it published, as unplugging it would.
+    ''' </summary>
+    Public Sub ParaNobreak(ByVal Nobreak As Process)
+        Nobreak.Kill()
+        Nobreak.WaitForExit()
+        IO.File.Delete("hid-device")
+        For Each Porta In IO.Directory.GetFiles(".", "COM*")
+            IO.File.Delete(Porta)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Changes the simulator's state as a tester editing nobreak.ini would.
+    ''' </summary>
+    Public Sub MudaNobreak(ByVal ParamArray Valores() As String)
+        Process.Start(New ProcessStartInfo("python3", Environment.GetEnvironmentVariable("POWERNT_STUBS") & "/nobreak.py set " & String.Join(" ", Valores)) With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
+    Public Function EstadoNobreak(ByVal Chave As String) As String
+        For Each Linha In IO.File.ReadAllLines("nobreak.ini")
+            If Linha.StartsWith(Chave & "=") Then Return Linha.Substring(Chave.Length + 1)
+        Next
+        Return Nothing
+    End Function
 
     ''' <summary>
     ''' Runs Acao on the next form of type T that is shown. The returned timer may be stopped to
@@ -63,8 +126,7 @@ Module Apoio
     End Function
 
     ''' <summary>
-    ''' Answers the next message box with the button that gives Resposta, keeping its text in
-    ''' UltimaMensagem.
+    ''' Answers the next message box with Resposta, keeping its text in UltimaMensagem.
     ''' </summary>
     Public Function ResponderMensagem(ByVal Resposta As DialogResult) As Timer
         Dim Tipo As Type = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
@@ -76,9 +138,7 @@ Module Apoio
                     If Janela.GetType() Is Tipo AndAlso Janela.Visible Then
                         Relogio.Stop()
                         UltimaMensagem = Tipo.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Janela)
-                        For Each Botao As Button In Tipo.GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Janela)
-                            If Botao IsNot Nothing AndAlso Botao.DialogResult = Resposta Then Botao.PerformClick()
-                        Next
+                        Janela.DialogResult = Resposta
                         Exit For
                     End If
                 Next
@@ -92,6 +152,13 @@ Module Apoio
     ''' </summary>
     Public Sub ClicaBarra(ByVal Janela As frmInterface, ByVal Botao As ToolBarButton)
         GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Janela.tlbPrincipal, {New ToolBarButtonClickEventArgs(Botao)})
+    End Sub
+
+    ''' <summary>
+    ''' Calls one of frmMonitor's own private steps, as its timers do.
+    ''' </summary>
+    Public Sub Executa(ByVal Monitor As frmMonitor, ByVal Metodo As String)
+        GetType(frmMonitor).GetMethod(Metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Monitor, Nothing)
     End Sub
 
 End Module
