@@ -9,6 +9,7 @@
  *   nobreak.ini  the simulator's state: the serial lines read CTS and DCD from it and write RTS
  *                and DTR into it
  *   winapi.log   one line per ExitWindowsEx / SetSuspendState / RegisterDeviceNotification call
+ *   suspend-fails  when it exists, SetSuspendState fails
  */
 #define _GNU_SOURCE
 #include <dlfcn.h>
@@ -110,9 +111,13 @@ int ExitWindowsEx(int flags, int reserved) {
 }
 
 /* ---- powrprof.dll ---- */
+/* Succeeds unless the file suspend-fails exists in the state folder, as on a machine that cannot
+ * hibernate. */
 long SetSuspendState(long hibernate, long force, long wakeup) {
+    char path[1024];
     record("SetSuspendState hibernate=%ld force=%ld disablewake=%ld", hibernate, force, wakeup);
-    return 1;
+    state_path(path, sizeof path, "suspend-fails");
+    return access(path, F_OK) == 0 ? 0 : 1;
 }
 
 /* ---- kernel32 CreateFileA ----

@@ -16,7 +16,7 @@ Module Apoio
     ''' Starts frmMonitor with empty settings but for the language (none when Idioma is 0), the
     ''' communication type and the port.
     ''' </summary>
-    Public Function IniciaMonitor(Optional ByVal Idioma As Integer = 3, Optional ByVal Modo As Integer = 0, Optional ByVal Porta As Integer = 1) As frmMonitor
+    Public Function IniciaMonitor(Optional ByVal Idioma As Integer = 3, Optional ByVal Modo As Integer = 0, Optional ByVal Porta As Integer = 1, Optional ByVal Configuracoes As String = "") As frmMonitor
         Try
             DeleteSetting("Power NT")
         Catch
@@ -26,6 +26,11 @@ Module Apoio
         If Idioma <> 0 Then SaveSetting("Power NT", "Configuracoes", "IdiomaPortugues1Spanol2English3", Idioma)
         SaveSetting("Power NT", "Configuracoes", "USB0TrueSerial1Standard2", Modo)
         SaveSetting("Power NT", "Configuracoes", "PortaSerial", Porta)
+        ' More settings as "Section/Key=Value;...".
+        For Each Item In Configuracoes.Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim Partes = Item.Split({"/"c, "="c}, 3)
+            SaveSetting("Power NT", Partes(0), Partes(1), Partes(2))
+        Next
         Return MostraMonitor()
     End Function
 
@@ -97,6 +102,23 @@ Module Apoio
     Public Sub MudaNobreak(ByVal ParamArray Valores() As String)
         Process.Start(New ProcessStartInfo("python3", Environment.GetEnvironmentVariable("POWERNT_STUBS") & "/nobreak.py set " & String.Join(" ", Valores)) With {.UseShellExecute = False}).WaitForExit()
     End Sub
+
+    ''' <summary>
+    ''' The event codes logged so far in log.txt, in order.
+    ''' </summary>
+    Public Function EventosRegistrados() As List(Of Integer)
+        Dim Codigos As New List(Of Integer)
+        If IO.File.Exists("log.txt") Then
+            For Each Linha In IO.File.ReadAllLines("log.txt")
+                Codigos.Add(CInt(Linha.Split(","c)(1)))
+            Next
+        End If
+        Return Codigos
+    End Function
+
+    Public Function Arquivo(ByVal Nome As String) As String
+        Return If(IO.File.Exists(Nome), IO.File.ReadAllText(Nome), "")
+    End Function
 
     Public Function EstadoNobreak(ByVal Chave As String) As String
         For Each Linha In IO.File.ReadAllLines("nobreak.ini")

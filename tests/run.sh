@@ -17,5 +17,5 @@ export POWERNT_STUBS="$top/stubs"
 export PATH="$top/stubs/bin:$PATH"
 export MONO_IOMAP=all
 cd "$out"
-rm -f log.txt nobreak.ini hid-device winapi.log COM*
+rm -rf log.txt nobreak.ini hid-device winapi.log mensagens.log suspend-fails email COM*
 xvfb-run -a -s "-screen 0 1024x768x24" mono "$runner" PowerNT.Tests.dll -parallel none -noappdomain "$@"
