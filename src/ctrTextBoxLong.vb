@@ -14,6 +14,11 @@ Public Class ctrTextBoxLong
     End Sub
 
 
+    Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
+        ' Passes the inner box's loss of focus on to users of this control.
+        RaiseEvent LostFocus()
+    End Sub
+
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If Asc(e.KeyChar) < 48 And Asc(e.KeyChar) > 57 And Asc(e.KeyChar) <> 8 Then e.Handled = True
 

@@ -177,6 +177,13 @@ Module Apoio
     End Sub
 
     ''' <summary>
+    ''' Raises LostFocus on a box as leaving it with the keyboard or mouse would.
+    ''' </summary>
+    Public Sub PerdeFoco(ByVal Caixa As Control)
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Caixa, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
     ''' Calls one of frmMonitor's own private steps, as its timers do.
     ''' </summary>
     Public Sub Executa(ByVal Monitor As frmMonitor, ByVal Metodo As String)

@@ -1,5 +1,4 @@
 Imports System.Globalization
-Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>
@@ -16,10 +15,6 @@ Public Class TesteControles
         Next
     End Sub
 
-    Private Sub SaiDaCaixa(ByVal Caixa As TextBox)
-        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Caixa, {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub DataRecebeAsBarrasEAvisaSeEstaCorreta()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
@@ -32,13 +27,13 @@ Public Class TesteControles
         Assert.Equal("31/12/202", Caixa.Text)
         Digita(Caixa.txtData, "4")
         Assert.Equal("31/12/2024", Caixa.Text)
-        SaiDaCaixa(Caixa.txtData)
+        PerdeFoco(Caixa.txtData)
         Assert.Equal(1, Corretas)
         Assert.Equal(New Date(2024, 12, 31), Caixa.Data)
 
         Caixa.Text = ""
         Digita(Caixa.txtData, "32132024")
-        SaiDaCaixa(Caixa.txtData)
+        PerdeFoco(Caixa.txtData)
         Assert.Equal(1, Erradas)
         Assert.Equal(CDate("0:0:0"), Caixa.Data)
     End Sub
@@ -48,12 +43,12 @@ Public Class TesteControles
         Dim Caixa As New ctrTextBoxHora
         Digita(Caixa.TextBox1, "0930")
         Assert.Equal("09:30", Caixa.Text)
-        SaiDaCaixa(Caixa.TextBox1)
+        PerdeFoco(Caixa.TextBox1)
         Assert.Equal("09:30", Caixa.Text)
 
         Caixa.Text = ""
         Digita(Caixa.TextBox1, "2400")
-        SaiDaCaixa(Caixa.TextBox1)
+        PerdeFoco(Caixa.TextBox1)
         Assert.Equal("", Caixa.Text)
     End Sub
 

@@ -1,0 +1,220 @@
+Imports Microsoft.Win32
+
+''' <summary>
+''' J8, J9, J11, J13, J14, J15, J17 and J18: the panels of the window frmMonitor opens.
+''' </summary>
+Public Class TestePaineis
+
+    Private Function AbreJanela(ByVal Monitor As frmMonitor, ByVal Botao As Func(Of frmInterface, ToolBarButton)) As frmInterface
+        Monitor.mnuMedidores.PerformClick()
+        Dim Janela = Monitor.frmInterface1
+        ClicaBarra(Janela, Botao(Janela))
+        Return Janela
+    End Function
+
+    <Fact>
+    Public Sub MedidoresTemFaixasEEscondemOQueONobreakNaoInforma()
+        Dim Monitor = IniciaMonitor()
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbMedidores)
+            Assert.Equal(4, Janela.gauTensaoEntrada.RegioesEscala.Count)
+            Assert.Equal(7, Janela.gauFrequencia.RegioesEscala.Count)
+            TensaoEntrada = -1
+            Carga = 35
+            Janela.AtualizaValoresInterface()
+            Assert.False(Janela.gauTensaoEntrada.Visible)
+            Assert.False(Janela.labTensaoEntrada.Visible)
+            Assert.True(Janela.gauCarga.Visible)
+            Assert.Equal(35.0, Janela.gauCarga.Valor)
+            TensaoEntrada = 220
+            Janela.AtualizaValoresInterface()
+            Assert.True(Janela.gauTensaoEntrada.Visible)
+            Assert.Equal(220.0, Janela.gauTensaoEntrada.Valor)
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StatusMostraConexaoRedeBateriaEContagem()
+        Dim Monitor = IniciaMonitor()
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbStatus)
+            Janela.AtualizaBarraDeStatus()
+            Assert.Equal("no", Janela.labStatusConectado1.Text)
+            Assert.True(Janela.btnDetectar.Visible)
+
+            StatusComunicacaoOk = True
+            StatusUtilityFail = True
+            StatusBateriaBaixa = True
+            Janela.AtualizaBarraDeStatus()
+            Assert.Equal("Connected", Janela.pnlConectado.Text)
+            Assert.Equal("failure", Janela.labStatusRedeEletrica1.Text)
+            Assert.Equal("Running on battery", Janela.pnlMensagemRede.Text)
+            Assert.Equal("low", Janela.labStatusBateria1.Text)
+            Assert.False(Janela.btnDetectar.Visible)
+
+            ContagemParaDesligamento = True
+            TempoDesligamento = 75
+            Janela.InterrupcaoLeitura()
+            Assert.Equal("00:01:15", Janela.labStatusDesligamento1.Text)
+            Assert.Equal("00:01:15", Janela.pnlTempoDesligamento.Text)
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GraficoDesenhaASerieEscolhida()
+        Dim Monitor = IniciaMonitor()
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbGraficos)
+            For i = 0 To 400
+                GraficoCarga(i) = 50
+                GraficoTensaoEntrada(i) = 0
+                GraficoTensaoSaida(i) = 220
+            Next
+            Dim Cor = Function(c As Color)
+                          Dim Imagem As New Bitmap(Janela.grfPrincipal.Width, Janela.grfPrincipal.Height)
+                          Janela.grfPrincipal.DrawToBitmap(Imagem, New Rectangle(0, 0, Imagem.Width, Imagem.Height))
+                          Dim Pontos = 0
+                          For x = 0 To Imagem.Width - 1
+                              For y = 0 To Imagem.Height - 1
+                                  If Imagem.GetPixel(x, y).ToArgb = c.ToArgb Then Pontos += 1
+                              Next
+                          Next
+                          Return Pontos
+                      End Function
+            Janela.rbtCarga.Checked = True
+            Janela.AtualizaGraficoInterface()
+            Assert.Equal(2, Janela.grfPrincipal.Mostrar)
+            Assert.Equal("Output load", Janela.grfPrincipal.CargaNome)
+            Assert.True(Cor(Janela.grfPrincipal.CorGrafico1) > 300)
+            Assert.Equal(0, Cor(Janela.grfPrincipal.CorGrafico2))
+
+            Janela.rbtTensoesEntradaSaida.Checked = True
+            Janela.AtualizaGraficoInterface()
+            Assert.Equal(1, Janela.grfPrincipal.Mostrar)
+            Assert.True(Cor(Janela.grfPrincipal.CorGrafico2) > 300)
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RelatorioFiltraPorDataETipoAvisaArquivoCorrompidoEApaga()
+        IO.File.WriteAllLines("log.txt", {
+            "#2026-01-10 10:00:00#,4,220,220,60,35,100,30",
+            "#2026-01-20 10:00:00#,3,220,220,60,35,100,30",
+            "#2026-01-20 11:00:00#,12,220,220,60,35,100,30",
+            "#2026-01-31 23:00:00#,99,220,220,60,35,100,30",
+            "#2026-02-01 10:00:00#,1,220,220,60,35,100,30"})
+        Dim Monitor = IniciaMonitor()
+        Try
+            GravaConfigBoolean("RelatorioFiltro", "Data", True)
+            GravaConfigData("RelatorioFiltro", "DataDe", New Date(2026, 1, 15))
+            GravaConfigData("RelatorioFiltro", "DataA", New Date(2026, 1, 31))
+            GravaConfigBoolean("RelatorioFiltro", "RedeOk", False)
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbRelatorios)
+            ' Kept: the bypass (no filter box) and the unknown code, inside the dates.
+            Assert.Equal(2, dtaRelatorio.Rows.Count)
+            Assert.Equal("Bypass mode:", dtaRelatorio.Rows(0)(1))
+            Assert.Equal("Filter applied", Janela.labFiltroAplicado.Text)
+            Assert.Equal("Time", Janela.dgcHorario.HeaderText)
+
+            IO.File.AppendAllText("log.txt", "não é um evento" & vbCrLf)
+            ClicaBarra(Janela, Janela.tbbStatus)
+            ClicaBarra(Janela, Janela.tbbRelatorios)
+            Assert.Equal("The event file is corrupt", Janela.labRelatorioErro.Text)
+            Assert.False(Janela.grdRelatorio.Visible)
+
+            ResponderMensagem(DialogResult.Yes)
+            Janela.btnRelatoriosApagar.PerformClick()
+            Assert.Equal("Delete all events?", UltimaMensagem)
+            Assert.Equal(0L, New IO.FileInfo("log.txt").Length)
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConfiguracoesLevamMinutosESegundosGravamEPerguntamAntesDeSair()
+        Dim Monitor = IniciaMonitor()
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbConfiguracoes)
+            Assert.Equal("20", Janela.txtDeslFalhaRedeMin.Text)
+            Janela.txtDeslFalhaRedeMin.Text = "135"
+            PerdeFoco(Janela.txtDeslFalhaRedeMin.TextBox1)
+            Assert.Equal("2", Janela.txtDeslFalhaRedeH.Text)
+            Assert.Equal("15", Janela.txtDeslFalhaRedeMin.Text)
+            Janela.txtDeslBateriaBaixaSeg.Text = "75"
+            PerdeFoco(Janela.txtDeslBateriaBaixaSeg.TextBox1)
+            Assert.Equal("1", Janela.txtDeslBateriaBaixaMin.Text)
+            Assert.Equal("15", Janela.txtDeslBateriaBaixaSeg.Text)
+            Janela.txtDeslNobreak.Text = "15"
+            PerdeFoco(Janela.txtDeslNobreak.TextBox1)
+            Assert.Equal("10", Janela.txtDeslNobreak.Text)
+
+            Janela.chkAutoIniciar.Checked = True
+            Janela.btnConfiguracoesAplicar.PerformClick()
+            Dim Run = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
+            Assert.Equal(Application.ExecutablePath, Registry.LocalMachine.OpenSubKey(Run).GetValue("Power NT"))
+            Assert.Equal("2", GetSetting("Power NT", "Configuracoes", "ShutDownFalhaRedeH", ""))
+            Assert.Equal("10", GetSetting("Power NT", "Configuracoes", "DesligamentoNobreak", ""))
+            Janela.chkAutoIniciar.Checked = False
+            Janela.btnConfiguracoesAplicar.PerformClick()
+            Assert.Null(Registry.LocalMachine.OpenSubKey(Run).GetValue("Power NT"))
+
+            Janela.txtComputador.Text = "servidor"
+            ResponderMensagem(DialogResult.No)
+            ClicaBarra(Janela, Janela.tbbStatus)
+            Assert.Equal("Save the changes?", UltimaMensagem)
+            Assert.Equal("", GetSetting("Power NT", "Configuracoes", "Computador", ""))
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MensagensEscondemOsTestesNoStandardEGravam()
+        Dim Monitor = IniciaMonitor(3, 2, 9)
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbMensagens)
+            Assert.False(Janela.txtTesteSolicitado.Visible)
+            Assert.False(Janela.chkRegistrarRetornoTeste.Visible)
+            Assert.Equal("Bypass mode:", Janela.txtBypass.Text)
+            Assert.False(Janela.btnMensagensAplicar.Enabled)
+            Janela.txtBypass.Text = "Nobreak em bypass"
+            Janela.chkAvisarBypass.Checked = False
+            Janela.btnMensagensAplicar.PerformClick()
+            Assert.Equal("Nobreak em bypass", GetSetting("Power NT", "Mensagens", "Bypass", ""))
+            Assert.Equal("False", GetSetting("Power NT", "MensagensAvisos", "Bypass", ""))
+            Assert.True(flagAtualizarVariaveis)
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AjudaSemNavegadorAvisaEEncerrarPerguntaAntes()
+        Dim Monitor = IniciaMonitor()
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbStatus)
+            ResponderMensagem(DialogResult.OK)
+            ClicaBarra(Janela, Janela.tbbAjuda)
+            Assert.Equal("Help is unavailable", UltimaMensagem)
+
+            ResponderMensagem(DialogResult.No)
+            ClicaBarra(Janela, Janela.tbbEncerrar)
+            Assert.Equal("Exit Power NT?", UltimaMensagem)
+            Assert.False(flagFechar)
+            ResponderMensagem(DialogResult.Yes)
+            ClicaBarra(Janela, Janela.tbbEncerrar)
+            Assert.True(flagFechar)
+        Finally
+            flagFechar = False
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+End Class
