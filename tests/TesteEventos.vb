@@ -31,7 +31,8 @@ Public Class TesteEventos
         Dim Nobreak = IniciaNobreak("serial", 6)
         Dim Monitor = IniciaMonitor(3, 1, 6, "Configuracoes/EnviarMensagens=True;Configuracoes/Computador=servidor;Configuracoes/AtivarEmail=True;Configuracoes/Servidor=127.0.0.1;Configuracoes/PortaSMTP=2526;Configuracoes/Remetente=nobreak@teste;Configuracoes/Destinatario=admin@teste;Configuracoes/Cabecalho=Power NT;MensagensAvisos/BateriaBaixa=False;MensagensRegistro/BateriaBaixa=False")
         Try
-            Assert.True(Aguarda(Function() EventosRegistrados.Contains(1), 10))
+            ' NET and MSG are started without waiting for them.
+            Assert.True(Aguarda(Function() EventosRegistrados.Contains(1) AndAlso Arquivo("mensagens.log").Contains("MSG servidor"), 10))
             Assert.Contains("Communication ok:", Popups)
             Assert.Contains("NET SEND servidor Communication ok:", Arquivo("mensagens.log"))
             Assert.Contains("MSG servidor Communication ok:", Arquivo("mensagens.log"))
