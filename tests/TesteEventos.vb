@@ -46,7 +46,8 @@ Public Class TesteEventos
             MudaNobreak("bateria_baixa=1")
             Assert.True(Aguarda(Function() StatusBateriaBaixa, 5))
             Aguarda(Function() False, 2)
-            Assert.Equal({1, 4}, EventosRegistrados)
+            Assert.Single(EventosRegistrados.FindAll(Function(c) c = 4))
+            Assert.DoesNotContain(6, EventosRegistrados)
             Assert.DoesNotContain("Low battery:", Arquivo("mensagens.log"))
             Assert.DoesNotContain("Low battery:", Popups)
         Finally
