@@ -138,6 +138,40 @@ Public Class TestePaineis
     End Sub
 
     <Fact>
+    Public Sub ImpressaoQuebraAPaginaPelaAlturaDoPapel()
+        Dim Monitor = IniciaMonitor()
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbStatus)
+            dtaRelatorio = New DataTable
+            For i = 0 To 7
+                dtaRelatorio.Columns.Add()
+            Next
+            For i = 1 To 200
+                dtaRelatorio.Rows.Add(Now, "Evento", 220, 220, 60, 35, 100, 30)
+            Next
+            Dim Altura = Janela.prnPrincipal.DefaultPageSettings.PaperSize.Height
+            PrintingRow = 0
+            PrintingPage = 0
+            Dim Imprime = Function()
+                              Dim Pagina As New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(850, Altura)), New Rectangle(0, 0, 850, Altura), New Rectangle(0, 0, 850, Altura), Janela.prnPrincipal.DefaultPageSettings)
+                              GetType(frmInterface).GetMethod("prnPrincipal_PrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Janela, {Janela.prnPrincipal, Pagina})
+                              Return Pagina.HasMorePages
+                          End Function
+            ' Rows go 10 px apart; a page ends once they pass the paper height less 300 px.
+            Dim PorPagina = (Altura - 300) \ 10 + 1
+            Assert.True(Imprime())
+            Assert.Equal(PorPagina, PrintingRow)
+            Assert.Equal(1, PrintingPage)
+            Do While Imprime()
+            Loop
+            Assert.Equal(200, PrintingRow)
+            Assert.Equal((200 - 1) \ PorPagina, PrintingPage)
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ConfiguracoesLevamMinutosESegundosGravamEPerguntamAntesDeSair()
         Dim Monitor = IniciaMonitor()
         Try
