@@ -138,6 +138,33 @@ Public Class TestePaineis
     End Sub
 
     <Fact>
+    Public Sub CadaTipoDeEventoDeUmAOnzeTemSeuFiltro()
+        Dim Linhas As New List(Of String)
+        For Codigo = 1 To 13
+            Linhas.Add("#2026-01-20 10:" & Codigo.ToString("00") & ":00#," & Codigo & ",220,220,60,35,100,30")
+        Next
+        IO.File.WriteAllLines("log.txt", Linhas)
+        Dim Monitor = IniciaMonitor()
+        Try
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbStatus)
+            Dim Filtros = {"ComunicacaoOk", "FalhaComunicacao", "RedeOk", "FalhaRede", "BateriaOk", "BateriaBaixa", "DesligamentoSistema", "HibernacaoSistema", "RetornoSistema", "TesteSolicitado", "RetornoTeste"}
+            For Codigo = 1 To 11
+                For Each Filtro In Filtros
+                    GravaConfigBoolean("RelatorioFiltro", Filtro, Filtro <> Filtros(Codigo - 1))
+                Next
+                ClicaBarra(Janela, Janela.tbbRelatorios)
+                Assert.Equal(12, dtaRelatorio.Rows.Count)
+                For Each Linha As DataRow In dtaRelatorio.Rows
+                    Assert.NotEqual(Codigo, CDate(Linha(0)).Minute)
+                Next
+                ClicaBarra(Janela, Janela.tbbStatus)
+            Next
+        Finally
+            Encerra(Monitor)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ImpressaoQuebraAPaginaPelaAlturaDoPapel()
         Dim Monitor = IniciaMonitor()
         Try
