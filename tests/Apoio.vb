@@ -46,6 +46,8 @@ Module Apoio
         StatusBateriaBaixa = False : StatusLastBateriaBaixa = False
         StatusTesteEmProgresso = False : StatusLastTesteEmProgresso = False
         StatusBeepLigado = False : StatusLastBeepLigado = False
+        StatusBypassBoostBuckActive = False : StatusLastBypassBoostBuckActive = False
+        StatusFalhaUPS = False : StatusLastFalhaUPS = False
         ContagemParaDesligamento = False
         Dim Monitor As New frmMonitor
         Monitor.Show()

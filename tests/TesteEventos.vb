@@ -27,6 +27,7 @@ Public Class TesteEventos
 
     <Fact>
     Public Sub CadaTransicaoDaUmAvisoUmaLinhaUmaMensagemDeRedeEUmEmailConformeAsMensagens()
+        IO.File.Delete("log.txt")
         Dim Smtp = IniciaSmtp(2526)
         Dim Nobreak = IniciaNobreak("serial", 6)
         Dim Monitor = IniciaMonitor(3, 1, 6, "Configuracoes/EnviarMensagens=True;Configuracoes/Computador=servidor;Configuracoes/AtivarEmail=True;Configuracoes/Servidor=127.0.0.1;Configuracoes/PortaSMTP=2526;Configuracoes/Remetente=nobreak@teste;Configuracoes/Destinatario=admin@teste;Configuracoes/Cabecalho=Power NT;MensagensAvisos/BateriaBaixa=False;MensagensRegistro/BateriaBaixa=False")
@@ -80,6 +81,7 @@ Public Class TesteEventos
 
     <Fact>
     Public Sub FalhaDeRedeContaBateriaBaixaCortaRetornoCancelaEOFimDesligaONobreakEOSistema()
+        IO.File.Delete("log.txt")
         Dim Nobreak = IniciaNobreak("serial", 7)
         Dim Monitor = IniciaMonitor(3, 1, 7, "Configuracoes/ShutDownFalhaRedeMin=1;Configuracoes/ShutDownBateriaBaixaSeg=4;Configuracoes/DesligamentoNobreak=3;Configuracoes/DesligarNobreak=True")
         Try
@@ -118,6 +120,7 @@ Public Class TesteEventos
 
     <Fact>
     Public Sub HibernarQueFalhaDesligaOSistema()
+        IO.File.Delete("log.txt")
         Dim Monitor = IniciaMonitor(3, 2, 9, "Configuracoes/HibernarTrueDesligarFalse=True")
         Try
             IO.File.WriteAllText("suspend-fails", "")
