@@ -14,6 +14,7 @@
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
+#include <fcntl.h>
 #include <stdarg.h>
 #include <sys/ioctl.h>
 #include <pthread.h>
@@ -180,6 +181,22 @@ int close(int fd) {
     if (!real) real = (int (*)(int))dlsym(RTLD_NEXT, "close");
     if (fd >= 0 && fd < 1024) { hid_fds[fd] = 0; free(hid_paths[fd]); hid_paths[fd] = NULL; }
     return real(fd);
+}
+
+/* On Windows a device never becomes a process's controlling terminal. A pseudo-terminal opened by
+ * a session leader (the program started under setsid, as from a launcher) would, and the program
+ * would die of SIGHUP when the simulator closes it; so no open here makes one. */
+int open(const char *path, int flags, ...) {
+    static int (*real)(const char *, int, ...);
+    mode_t mode = 0;
+    if (flags & (O_CREAT | O_TMPFILE)) {
+        va_list ap;
+        va_start(ap, flags);
+        mode = va_arg(ap, mode_t);
+        va_end(ap);
+    }
+    if (!real) real = (int (*)(const char *, int, ...))dlsym(RTLD_NEXT, "open");
+    return real(path, flags | O_NOCTTY, mode);
 }
 
 /* ---- serial lines ----
