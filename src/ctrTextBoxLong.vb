@@ -20,7 +20,7 @@ Public Class ctrTextBoxLong
     End Sub
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
-        If Asc(e.KeyChar) < 48 And Asc(e.KeyChar) > 57 And Asc(e.KeyChar) <> 8 Then e.Handled = True
+        If (Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57) And Asc(e.KeyChar) <> 8 Then e.Handled = True
 
         ' Enter acts as Tab. Handled stops the key from reaching the box.
         If Asc(e.KeyChar) = 13 Then

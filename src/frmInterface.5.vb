@@ -81,8 +81,9 @@ Partial Public Class frmInterface
 
     ''' <summary>
     ''' Prints dtaRelatorio in eight columns. The x positions (50, 200, 400, 450, 500, 550, 600,
-    ''' 650) are shared by the headers and the rows, so data columns 0 to 7 must stay in the same
-    ''' order as GridColumnStyles 0 to 7.
+    ''' 650) are shared by the headers and the rows. GridColumnStyles 4 to 6 are Carga, Bateria and
+    ''' Frequencia, while data columns 4 to 6 are Frequencia, Carga and Bateria, so each row draws
+    ''' data column 5, 6 and 4 under them.
     ''' </summary>
     Private Sub prnPrincipal_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prnPrincipal.PrintPage
         Dim YPos As Integer
@@ -116,9 +117,9 @@ Partial Public Class frmInterface
             e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(1), fntTexto, objBrush, 200, YPos + LinesPerPage)
             e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(2), fntTexto, objBrush, 400, YPos + LinesPerPage)
             e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(3), fntTexto, objBrush, 450, YPos + LinesPerPage)
-            e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(4), fntTexto, objBrush, 500, YPos + LinesPerPage)
-            e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(5), fntTexto, objBrush, 550, YPos + LinesPerPage)
-            e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(6), fntTexto, objBrush, 600, YPos + LinesPerPage)
+            e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(5), fntTexto, objBrush, 500, YPos + LinesPerPage)
+            e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(6), fntTexto, objBrush, 550, YPos + LinesPerPage)
+            e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(4), fntTexto, objBrush, 600, YPos + LinesPerPage)
             e.Graphics.DrawString(dtaRelatorio.Rows(PrintingRow).Item(7), fntTexto, objBrush, 650, YPos + LinesPerPage)
             ' Advances before the page-break test, so the next page starts at the first row not
             ' yet drawn.
@@ -397,7 +398,7 @@ Partial Public Class frmInterface
         GravaConfigString("Configuracoes", "Destinatario", txtDestinatario.Text)
         GravaConfigString("Configuracoes", "Cabecalho", txtCabecalho.Text)
         GravaConfigString("Configuracoes", "Servidor", txtServidorSMTP.Text)
-        GravaConfigLong("Configuracoes", "PortaSMTP", txtPortaSMTP.Text)
+        GravaConfigLong("Configuracoes", "PortaSMTP", Val(txtPortaSMTP.Text))
         GravaConfigString("Configuracoes", "Conta", txtConta.Text)
         GravaConfigString("Configuracoes", "Senha", txtSenha.Text)
         GravaConfigString("Configuracoes", "Autenticacao", chkAutenticacao.Checked)

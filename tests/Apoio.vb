@@ -186,6 +186,17 @@ Module Apoio
     End Sub
 
     ''' <summary>
+    ''' Types Texto into a box one key at a time, as the keyboard does: each character comes to the
+    ''' box as WM_CHAR, through its KeyPress.
+    ''' </summary>
+    Public Sub Digita(ByVal Caixa As TextBox, ByVal Texto As String)
+        Dim WndProc = GetType(TextBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each Letra As Char In Texto
+            WndProc.Invoke(Caixa, {Message.Create(Caixa.Handle, &H102, New IntPtr(AscW(Letra)), IntPtr.Zero)})
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Calls one of frmMonitor's own private steps, as its timers do.
     ''' </summary>
     Public Sub Executa(ByVal Monitor As frmMonitor, ByVal Metodo As String)

@@ -6,15 +6,6 @@ Imports System.Threading
 ''' </summary>
 Public Class TesteControles
 
-    ''' <summary>
-    ''' Types Texto one character at a time, as the keyboard would.
-    ''' </summary>
-    Private Sub Digita(ByVal Caixa As TextBox, ByVal Texto As String)
-        For Each Letra As Char In Texto
-            Caixa.Text &= Letra
-        Next
-    End Sub
-
     <Fact>
     Public Sub DataRecebeAsBarrasEAvisaSeEstaCorreta()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
@@ -53,8 +44,10 @@ Public Class TesteControles
     End Sub
 
     <Fact>
-    Public Sub LongLeONumeroDoInicioDoTexto()
+    Public Sub LongRecusaLetrasELeONumeroDoInicioDoTexto()
         Dim Caixa As New ctrTextBoxLong
+        Digita(Caixa.TextBox1, "7a2" & vbBack)
+        Assert.Equal("7", Caixa.Text)
         Caixa.Text = "12abc"
         Assert.Equal(12L, Caixa.Valor)
         Caixa.Valor = 5

@@ -111,11 +111,18 @@ Public Class TestePaineis
             "#2026-02-01 10:00:00#,1,220,220,60,35,100,30"})
         Dim Monitor = IniciaMonitor()
         Try
-            GravaConfigBoolean("RelatorioFiltro", "Data", True)
-            GravaConfigData("RelatorioFiltro", "DataDe", New Date(2026, 1, 15))
-            GravaConfigData("RelatorioFiltro", "DataA", New Date(2026, 1, 31))
             GravaConfigBoolean("RelatorioFiltro", "RedeOk", False)
             Dim Janela = AbreJanela(Monitor, Function(j) j.tbbRelatorios)
+            Assert.Equal(4, dtaRelatorio.Rows.Count)
+            ' The dates as the user types them, day first.
+            Janela.btnRelatoriosFiltrar.PerformClick()
+            Janela.chkRelatoriosFiltroData.Checked = True
+            Digita(Janela.txtRelatoriosFiltroDataDe.txtData, "15012026")
+            PerdeFoco(Janela.txtRelatoriosFiltroDataDe.txtData)
+            Digita(Janela.txtRelatoriosFiltroDataA.txtData, "31012026")
+            PerdeFoco(Janela.txtRelatoriosFiltroDataA.txtData)
+            Assert.Equal("15/01/2026", Janela.txtRelatoriosFiltroDataDe.Text)
+            Janela.btnRelatoriosFiltroAplicar.PerformClick()
             ' Kept: the bypass (no filter box) and the unknown code, inside the dates.
             Assert.Equal(2, dtaRelatorio.Rows.Count)
             Assert.Equal("Bypass mode:", dtaRelatorio.Rows(0)(1))
@@ -165,22 +172,22 @@ Public Class TestePaineis
     End Sub
 
     <Fact>
-    Public Sub ImpressaoQuebraAPaginaPelaAlturaDoPapel()
+    Public Sub ImpressaoPoeCadaValorSobSeuCabecalhoEQuebraAPaginaPelaAlturaDoPapel()
+        Dim Linhas As New List(Of String)
+        For i = 1 To 200
+            Linhas.Add("#2026-01-20 10:00:00#,4,221,222,60,35,99,30")
+        Next
+        IO.File.WriteAllLines("log.txt", Linhas)
         Dim Monitor = IniciaMonitor()
         Try
-            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbStatus)
-            dtaRelatorio = New DataTable
-            For i = 0 To 7
-                dtaRelatorio.Columns.Add()
-            Next
-            For i = 1 To 200
-                dtaRelatorio.Rows.Add(Now, "Evento", 220, 220, 60, 35, 100, 30)
-            Next
+            Dim Janela = AbreJanela(Monitor, Function(j) j.tbbRelatorios)
             Dim Altura = Janela.prnPrincipal.DefaultPageSettings.PaperSize.Height
             PrintingRow = 0
             PrintingPage = 0
+            Dim Folha As Bitmap = Nothing
             Dim Imprime = Function()
-                              Dim Pagina As New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(850, Altura)), New Rectangle(0, 0, 850, Altura), New Rectangle(0, 0, 850, Altura), Janela.prnPrincipal.DefaultPageSettings)
+                              Folha = New Bitmap(850, Altura)
+                              Dim Pagina As New Printing.PrintPageEventArgs(Graphics.FromImage(Folha), New Rectangle(0, 0, 850, Altura), New Rectangle(0, 0, 850, Altura), Janela.prnPrincipal.DefaultPageSettings)
                               GetType(frmInterface).GetMethod("prnPrincipal_PrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Janela, {Janela.prnPrincipal, Pagina})
                               Return Pagina.HasMorePages
                           End Function
@@ -189,6 +196,24 @@ Public Class TestePaineis
             Assert.True(Imprime())
             Assert.Equal(PorPagina, PrintingRow)
             Assert.Equal(1, PrintingPage)
+
+            ' Under the header at x, the first row (y = 120) shows the value of that header's column.
+            Dim Fonte As New Font("Verdana", 8, FontStyle.Regular)
+            Dim X = {50, 200, 400, 450, 500, 550, 600, 650}
+            For n = 2 To 7
+                Dim Valor = CStr(dtaRelatorio.Rows(0)(Janela.dgtRelatorio.GridColumnStyles(n).MappingName))
+                Dim Esperada As New Bitmap(850, Altura)
+                Graphics.FromImage(Esperada).DrawString(Valor, Fonte, Brushes.Black, X(n), 120)
+                Dim Tinta = 0
+                For px = X(n) To X(n) + 45
+                    For py = 120 To 130
+                        Assert.Equal(Esperada.GetPixel(px, py), Folha.GetPixel(px, py))
+                        If Esperada.GetPixel(px, py).A > 0 Then Tinta += 1
+                    Next
+                Next
+                Assert.True(Tinta > 0)
+            Next
+
             Do While Imprime()
             Loop
             Assert.Equal(200, PrintingRow)
@@ -217,7 +242,10 @@ Public Class TestePaineis
             Assert.Equal("10", Janela.txtDeslNobreak.Text)
 
             Janela.chkAutoIniciar.Checked = True
+            Janela.txtPortaSMTP.Text = ""
+            Janela.txtConta.Text = "conta"
             Janela.btnConfiguracoesAplicar.PerformClick()
+            Assert.Equal("conta", GetSetting("Power NT", "Configuracoes", "Conta", ""))
             Dim Run = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
             Assert.Equal(Application.ExecutablePath, Registry.LocalMachine.OpenSubKey(Run).GetValue("Power NT"))
             Assert.Equal("2", GetSetting("Power NT", "Configuracoes", "ShutDownFalhaRedeH", ""))
