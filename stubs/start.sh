@@ -17,7 +17,7 @@ if [ -z "$DISPLAY" ]; then
     Xvfb "$DISPLAY" -screen 0 1280x1024x24 >/dev/null 2>&1 &
     sleep 1
 fi
-pgrep -x openbox >/dev/null || { openbox >/dev/null 2>&1 & sleep 1; }
+openbox >/dev/null 2>&1 & sleep 1
 pgrep -x trayer >/dev/null || { trayer --edge bottom --align right --widthtype pixel --width 120 --height 24 >/dev/null 2>&1 & sleep 1; }
 
 run=software/microsoft/windows/currentversion/run
