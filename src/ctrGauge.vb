@@ -167,6 +167,13 @@ Public Class ctrGauge
     Private Sub Gauge_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim g As Graphics = e.Graphics
 
+        If varEscalaFim = varEscalaInicio Then
+            ' An empty span would divide by zero in the bands, divisions and percent below. These
+            ' fields are overwritten, so later paints and the getters report 0-100.
+            varEscalaFim = 100
+            varEscalaInicio = 0
+        End If
+
         Dim recFundo As New RectangleF(0, 0, Me.Width - 1I, Me.Height - 1I)
         Dim backBroush As New SolidBrush(varCorFundo)
         g.FillRectangle(backBroush, recFundo)
@@ -206,8 +213,8 @@ Public Class ctrGauge
             If varDivisaoSecundaria <> 0 Then
 
                 ' Step as a percent of the scale. Divisions of 5 on a 0-50 scale give 10, so ticks
-                ' fall at 0, 10 ... 100.
-                Dim intervaloO2 As Single = (varDivisaoSecundaria / (varEscalaFim - varEscalaInicio)) * 100
+                ' fall at 0, 10 ... 100; on a reversed scale the step stays positive.
+                Dim intervaloO2 As Single = Math.Abs((varDivisaoSecundaria / (varEscalaFim - varEscalaInicio)) * 100)
                 Dim i2 As Single = 0
                 ' And binds tighter than Or, so each pair is tested together.
                 Do While intervaloO2 >= 0 And i2 <= 100 Or intervaloO2 < 0 And i2 >= 100
@@ -255,18 +262,11 @@ Public Class ctrGauge
 
                     ' Turns the percent back into a scale value: i = 25 on a 0-200 scale gives 50.
                     g.DrawString(FormatNumber(i * (varEscalaFim - varEscalaInicio) / 100 + varEscalaInicio, varCasasDecimaisEscala).ToString, fonteDivisaoPrincipal, drawBrush, igrau + vetorX, jgrau - 10)
-                    i = i + varDivisaoPrincipal / (varEscalaFim - varEscalaInicio) * 100
+                    i = i + Math.Abs(varDivisaoPrincipal / (varEscalaFim - varEscalaInicio) * 100)
                 Loop
             End If
 
         'Escala
-
-        If varEscalaFim = varEscalaInicio Then
-            ' An empty span would divide by zero in the percent below. These fields are
-            ' overwritten, so later paints and the getters report 0-100.
-            varEscalaFim = 100
-            varEscalaInicio = 0
-        End If
 
         ' Rounded to a whole percent, so the needle moves in 0.9 degree steps. The clamps keep it
         ' inside the dial.

@@ -121,5 +121,6 @@ Public Class ctrTextBoxHora
             TextBox1.Text = ""
 
         End If
+        RaiseEvent LostFocus()
     End Sub
 End Class

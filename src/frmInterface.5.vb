@@ -48,7 +48,7 @@ Partial Public Class frmInterface
     Private Sub btnRelatoriosSelecionarTudo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRelatoriosSelecionarTudo.Click
         'SELECIONA TUDO
         Dim i As Integer
-        For i = 0 To grdRelatorio.VisibleRowCount() - 1
+        For i = 0 To dtaRelatorio.Rows.Count - 1
             grdRelatorio.Select(i)
         Next
     End Sub

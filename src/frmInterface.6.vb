@@ -742,9 +742,9 @@ Partial Public Class frmInterface
     ''' <summary>
     ''' Each record in idiomas.txt is four comma-delimited fields: control name, Portuguese text,
     ''' Spanish text, English text. The file must hold a whole number of records, because a short
-    ''' last record makes Input read past the end and raise an error. An Idioma other than 1, 2 or 3
-    ''' still reads the whole file but changes no text. File number 1 must not be open elsewhere
-    ''' while this runs.
+    ''' last record makes Input read past the end and raise an error, after the file is closed. An
+    ''' Idioma other than 1, 2 or 3 still reads the whole file but changes no text. File number 1
+    ''' must not be open elsewhere while this runs.
     ''' </summary>
     Private Sub SelecionaIdioma(ByVal Idioma As Integer)
 
@@ -758,33 +758,35 @@ Partial Public Class frmInterface
         ' readers are not blocked.
         FileOpen(1, GetPath() & "idiomas.txt", OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
 
-        ' EOF is tested before each record, so an empty file changes no text.
-        While EOF(1) = False
+        Try
+            ' EOF is tested before each record, so an empty file changes no text.
+            While EOF(1) = False
 
-            Input(1, varControle)
-            Input(1, varPortugues)
-            Input(1, varSpanol)
-            Input(1, varEnglish)
+                Input(1, varControle)
+                Input(1, varPortugues)
+                Input(1, varSpanol)
+                Input(1, varEnglish)
 
-            Select Case Idioma
+                Select Case Idioma
 
-                Case 1 'Português (Brasil)
+                    Case 1 'Português (Brasil)
 
-                    DefineTextoControle(varControle, varPortugues)
+                        DefineTextoControle(varControle, varPortugues)
 
-                Case 2 'Spanol (Spain)
+                    Case 2 'Spanol (Spain)
 
-                    DefineTextoControle(varControle, varSpanol)
+                        DefineTextoControle(varControle, varSpanol)
 
-                Case 3 'English (United States)
+                    Case 3 'English (United States)
 
-                    DefineTextoControle(varControle, varEnglish)
+                        DefineTextoControle(varControle, varEnglish)
 
-            End Select
+                End Select
 
-        End While
-
-        FileClose(1)
+            End While
+        Finally
+            FileClose(1)
+        End Try
 
         ' Toolbar buttons are not members of any Controls collection, so the file loop above
         ' cannot reach them and their tooltips are set here. The chart series names are only

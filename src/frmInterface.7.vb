@@ -228,6 +228,8 @@ Partial Public Class frmInterface
 
         'Tenta conectar na porta serial, antes tenta TrueSerial, depois serial standard
         For Porta = 1 To 20
+            ' A USB UPS the user accepted ends the search.
+            If AchouComunicacao Then Exit For
 
             'Primeiro tenta TrueSerial
             If TentarTrueSerial(Porta) Then

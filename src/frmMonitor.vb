@@ -86,9 +86,9 @@ Public Class frmMonitor
 
         nfiPrincipal.Icon = IconeNaoConectado.Icone
 
-        ' The count includes this process, so this fires only when three or more processes share
-        ' this executable's name.
-        If Process.GetProcessesByName(System.IO.Path.GetFileNameWithoutExtension(Process.GetCurrentProcess.MainModule.ModuleName)).Length > 2 Then
+        ' The count includes this process, so this fires when another process shares this
+        ' executable's name.
+        If Process.GetProcessesByName(System.IO.Path.GetFileNameWithoutExtension(Process.GetCurrentProcess.MainModule.ModuleName)).Length > 1 Then
             MessageBox.Show(ObtemMensagemIdioma("msgJaExecutado", IdiomaPortugues1Spanol2English3), "Power NT", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
             Application.Exit()
         End If
@@ -449,7 +449,7 @@ Public Class frmMonitor
 
         TensaoSaidaNominal = Val(Mid(Texto, 2, 3)) + Val(Mid(Texto, 6, 1)) / 10
         CargaNominal = Val(Mid(Texto, 8, 3))
-        FrequenciaNominal = Val(Mid(Texto, 24, 2)) + Val(Mid(Texto, 27, 1)) / 10
+        FrequenciaNominal = Val(Mid(Texto, 18, 2)) + Val(Mid(Texto, 21, 1)) / 10
         If Mid(Texto, 14, 1) = "." Then TensaoBateriaNominal = Val(Mid(Texto, 12, 2)) + Val(Mid(Texto, 15, 2)) / 100
         If Mid(Texto, 15, 1) = "." Then TensaoBateriaNominal = Val(Mid(Texto, 12, 3)) + Val(Mid(Texto, 16, 1)) / 10
 
@@ -555,7 +555,7 @@ Public Class frmMonitor
 
         ' The exact-value checks rely on the one-second decrement. A timer set below 60 or 2 skips
         ' that warning.
-        If TempoDesligamento = 60 Then
+        If ContagemParaDesligamento And TempoDesligamento = 60 Then
             MostraMensagemLocal(ObtemMensagemIdioma("msg1Minuto", IdiomaPortugues1Spanol2English3), 5, True)
         End If
 
@@ -669,7 +669,6 @@ Public Class frmMonitor
         'Catch unhandled exceptions and display to the user.  
 
         Try
-            MyBase.WndProc(m)
             Const WM_POWERBROADCAST As Integer = &H218
             Const PBT_APMRESUMEAUTOMATIC As Integer = &H12
 
@@ -680,9 +679,9 @@ Public Class frmMonitor
             Const WM_ENDSESSION As Integer = &H16
 
             ' At session end the UPS off command is sent synchronously, because the main timer may
-            ' not tick again.
+            ' not tick again. WParam 0 means the session goes on.
             If DesligarNobreak Then
-                If m.Msg = WM_ENDSESSION Then
+                If m.Msg = WM_ENDSESSION And m.WParam.ToInt64 <> 0 Then
                     Select Case USB0TrueSerial1Standard2
                         Case 0, 1
                             EscreveNobreak("S" & Strings.Right("00" & DesligamentoNobreak.ToString.Trim, 2) + vbCr)
@@ -1389,8 +1388,9 @@ Public Class frmMonitor
                     End If
                 End If 'Query outputreportbuffer size
 
-                ' Write the output report before reading an input report.
-                If EscreveELe Then
+                ' Write the output report before reading an input report. No read is started while
+                ' one is still pending, since a second BeginRead would wait for it.
+                If EscreveELe And Not transferInProgress Then
                     success = False
 
                     If MyHid.Capabilities.InputReportByteLength > 0 Then
@@ -1462,6 +1462,7 @@ Public Class frmMonitor
             If (Not LeituraFinalizada) Then
                 If (fileStreamdevicedata.CanRead) Then
                     tmrLeUSBTimeout.Start()
+                    transferInProgress = True
                     fileStreamdevicedata.BeginRead(InputReportBuffer, 0, InputReportBuffer.Length, New AsyncCallback(AddressOf GetInputReportData1), InputReportBuffer)
                 Else    ' if fileStreamdevicedata.canread false so must 
                     ' be problem with connection
@@ -1496,6 +1497,7 @@ Public Class frmMonitor
             hidHandle.Close()
         End If
         myDeviceDetected = False
+        transferInProgress = False
 
     End Sub
 
@@ -1510,7 +1512,7 @@ Public Class frmMonitor
                 End If
             ElseIf m.WParam.ToInt32 = &H8004 Then
                 If MyDeviceManagement.DeviceNameMatch(m, myDevicePathName) Then
-                    frmMy.myDeviceDetected = False
+                    frmMy.CloseCommunications()
                 End If
             End If
         Catch ex As Exception

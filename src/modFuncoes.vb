@@ -10,7 +10,6 @@ Module modFuncoes
         For i = 0 To ListaImagens.Images.Count - 1
             Dim ItemIcone As New ListaIcones
             ItemIcone.Indice = i
-            Dim x As New Bitmap(32, 32)
             ' Every image in the list must be a Bitmap, or this CType conversion throws.
             Dim oIcone As Icon = Icon.FromHandle(CType(ListaImagens.Images.Item(i), Bitmap).GetHicon())
             ItemIcone.Icone = oIcone
@@ -38,31 +37,34 @@ Module modFuncoes
         Dim NomeMsg As String
         Dim Msg1, Msg2, Msg3 As String
         Dim MsgEscolhida As String
-        ' Each pass reads four fields, so the file must hold whole groups of four. The loop does
-        ' not stop at a match, so the last record with a given name wins.
-        Do While Not EOF(2)
+        Try
+            ' Each pass reads four fields, so the file must hold whole groups of four. The loop does
+            ' not stop at a match, so the last record with a given name wins.
+            Do While Not EOF(2)
 
-            Input(2, NomeMsg)
-            Input(2, Msg1)
-            Input(2, Msg2)
-            Input(2, Msg3)
+                Input(2, NomeMsg)
+                Input(2, Msg1)
+                Input(2, Msg2)
+                Input(2, Msg3)
 
-            If NomeMsg.ToUpper = Nome.ToUpper Then
-                Select Case Idioma
-                    Case 1
-                        MsgEscolhida = Msg1
-                    Case 2
-                        MsgEscolhida = Msg2
-                    Case 3
-                        MsgEscolhida = Msg3
-                End Select
+                If NomeMsg.ToUpper = Nome.ToUpper Then
+                    Select Case Idioma
+                        Case 1
+                            MsgEscolhida = Msg1
+                        Case 2
+                            MsgEscolhida = Msg2
+                        Case 3
+                            MsgEscolhida = Msg3
+                    End Select
 
-            End If
+                End If
 
-        Loop
-
-        ' File number 2 is fixed, so no other code may hold that number open while this runs.
-        FileClose(2)
+            Loop
+        Finally
+            ' File number 2 is fixed, so no other code may hold that number open while this runs.
+            ' It is closed even when a read fails.
+            FileClose(2)
+        End Try
 
         Return MsgEscolhida
 

@@ -32,6 +32,10 @@ Public Class TesteComunicacao
             Assert.True(Aguarda(Function() StatusComunicacaoOk AndAlso TensaoSaida = 220 AndAlso PorcentagemBateria = 100, 10))
             MudaNobreak("tensao_bateria=24.0", "bypass=1")
             Assert.True(Aguarda(Function() PorcentagemBateria = 67 AndAlso StatusBypassBoostBuckActive, 6))
+            ' Still plugged in, but silent for 12 s: the program does not wait on it.
+            Process.Start("sh", "-c ""kill -STOP " & Nobreak.Id & "; sleep 12; kill -CONT " & Nobreak.Id & """")
+            Assert.True(Aguarda(Function() Not StatusComunicacaoOk, 10))
+            Assert.True(Aguarda(Function() StatusComunicacaoOk, 20))
             MudaNobreak("ligado=0")
             Assert.True(Aguarda(Function() Not StatusComunicacaoOk, 20))
             MudaNobreak("ligado=1")
@@ -85,17 +89,27 @@ Public Class TesteComunicacao
     Public Sub DetectarAchaONobreakEmUsbTrueSerialEStandardEGravaAEscolha()
         For Each Caso In {({"serial", "4", "1", "4"}), ({"standard", "5", "2", "5"}), ({"usb", "1", "0", "0"})}
             Dim Nobreak = IniciaNobreak(Caso(0), Caso(1))
+            ' Beside the USB UPS a True-serial one, which the search must not reach once USB is taken.
+            Dim Outro = If(Caso(0) = "usb", IniciaNobreak("serial", 3), Nothing)
             Dim Monitor = IniciaMonitor(3, 0)
             Try
                 Monitor.mnuMedidores.PerformClick()
                 Dim Janela = Monitor.frmInterface1
                 ClicaBarra(Janela, Janela.tbbStatus)
-                ResponderMensagem(DialogResult.Yes)
+                ' Every question is answered Yes and counted.
+                Dim Perguntas = 0
+                Dim Resposta = ResponderMensagem(DialogResult.Yes)
+                AddHandler Resposta.Tick, Sub()
+                                              If Not Resposta.Enabled Then Perguntas += 1 : Resposta.Start()
+                                          End Sub
                 Janela.btnDetectar.PerformClick()
+                Resposta.Stop()
+                Assert.Equal(1, Perguntas)
                 Assert.Equal(Caso(2), GetSetting("Power NT", "Configuracoes", "USB0TrueSerial1Standard2", ""))
                 Assert.Equal(Caso(3), GetSetting("Power NT", "Configuracoes", "PortaSerial", ""))
             Finally
                 Encerra(Monitor)
+                If Outro IsNot Nothing Then Outro.Kill() : Outro.WaitForExit()
                 ParaNobreak(Nobreak)
             End Try
         Next
@@ -116,9 +130,10 @@ Public Class TesteComunicacao
             Assert.Equal(-1.0, Temperatura)
             Assert.Equal({True, False, True, False, False, False, False, True}, {StatusUtilityFail, StatusBateriaBaixa, StatusBypassBoostBuckActive, StatusFalhaUPS, StatusUPSStandBy, StatusTesteEmProgresso, StatusShutdownAtivo, StatusBeepLigado})
 
-            FDados = "#220.0 004 24.00 60.0"
+            FDados = "#220.0 004 24.00 50.0"
             Executa(Monitor, "FPronto")
             Assert.Equal(24.0, TensaoBateriaNominal)
+            Assert.Equal(50.0, FrequenciaNominal)
             FDados = "#120.0 004 012.0 60.0"
             Executa(Monitor, "FPronto")
             Assert.Equal(12.0, TensaoBateriaNominal)

@@ -32,10 +32,13 @@ Public Class TesteControles
     <Fact>
     Public Sub HoraRecebeOsDoisPontosEApagaHoraInvalida()
         Dim Caixa As New ctrTextBoxHora
+        Dim Saidas As Integer
+        AddHandler Caixa.LostFocus, Sub() Saidas += 1
         Digita(Caixa.TextBox1, "0930")
         Assert.Equal("09:30", Caixa.Text)
         PerdeFoco(Caixa.TextBox1)
         Assert.Equal("09:30", Caixa.Text)
+        Assert.Equal(1, Saidas)
 
         Caixa.Text = ""
         Digita(Caixa.TextBox1, "2400")
@@ -52,6 +55,28 @@ Public Class TesteControles
         Assert.Equal(12L, Caixa.Valor)
         Caixa.Valor = 5
         Assert.Equal("5", Caixa.Text)
+    End Sub
+
+    <Fact>
+    Public Sub GaugeDesenhaEscalaVaziaOuInvertidaSemErroNemTravar()
+        ' scale start, scale end
+        For Each Escala In {({0.0, 0.0}), ({100.0, 0.0})}
+            Dim Mostrador As New ctrGauge With {.EscalaInicio = Escala(0), .EscalaFim = Escala(1), .DivisaoPrincipal = 10, .DivisaoSecundaria = 5}
+            Mostrador.RegioesEscala.Add(New RegioesEscala With {.Inicio = 20, .Fim = 60, .Cor = Color.Green})
+            Dim Imagem As New Bitmap(160, 120)
+            Dim Erro As Exception = Nothing
+            ' Painted on a thread of its own, so that a paint that never ends fails the test.
+            Dim Desenho As New Thread(Sub()
+                                          Try
+                                              GetType(Control).GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Mostrador, {New PaintEventArgs(Graphics.FromImage(Imagem), New Rectangle(0, 0, 160, 120))})
+                                          Catch ex As Exception
+                                              Erro = ex
+                                          End Try
+                                      End Sub) With {.IsBackground = True}
+            Desenho.Start()
+            Assert.True(Desenho.Join(5000))
+            Assert.Null(Erro)
+        Next
     End Sub
 
 End Class

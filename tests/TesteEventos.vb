@@ -92,6 +92,9 @@ Public Class TesteEventos
             MudaNobreak("falha_rede=0")
             Assert.True(Aguarda(Function() Not ContagemParaDesligamento, 5))
             Assert.Equal(60L, TempoDesligamento)
+            ' Resting at 60 with no countdown gives no one-minute warning.
+            Aguarda(Function() False, 2)
+            Assert.DoesNotContain("The system will shut down in 1 minute", Popups)
 
             MudaNobreak("falha_rede=1")
             Assert.True(Aguarda(Function() ContagemParaDesligamento, 5))
@@ -109,9 +112,23 @@ Public Class TesteEventos
             Assert.Equal("True", GetSetting("Power NT", "Status", "Ligado", ""))
             MudaNobreak("ultimo_comando=")
             Assert.True(Aguarda(Function() Monitor.serPrincipal.IsOpen, 5))
-            Dim Fim = Message.Create(Monitor.Handle, &H16, New IntPtr(1), IntPtr.Zero)
-            GetType(frmMonitor).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Monitor, {Fim})
+            Dim WndProc = GetType(frmMonitor).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+            ' A session that goes on (WParam 0) keeps the UPS on.
+            WndProc.Invoke(Monitor, {Message.Create(Monitor.Handle, &H16, IntPtr.Zero, IntPtr.Zero)})
+            Aguarda(Function() False, 2)
+            Assert.Equal("", EstadoNobreak("ultimo_comando"))
+            WndProc.Invoke(Monitor, {Message.Create(Monitor.Handle, &H16, New IntPtr(1), IntPtr.Zero)})
             Assert.True(Aguarda(Function() EstadoNobreak("ultimo_comando") = "S03", 5))
+            ' The form handles each message once: a close that is refused is asked once.
+            Dim Pedidos = 0
+            Dim Recusa As FormClosingEventHandler = Sub(s, e)
+                                                        Pedidos += 1
+                                                        e.Cancel = True
+                                                    End Sub
+            AddHandler Monitor.FormClosing, Recusa
+            WndProc.Invoke(Monitor, {Message.Create(Monitor.Handle, &H10, IntPtr.Zero, IntPtr.Zero)})
+            RemoveHandler Monitor.FormClosing, Recusa
+            Assert.Equal(1, Pedidos)
         Finally
             Encerra(Monitor)
             ParaNobreak(Nobreak)

@@ -47,4 +47,18 @@ Public Class TesteInterface
         Encerra(Monitor)
     End Sub
 
+    <Fact>
+    Public Sub UmRegistroIncompletoEmIdiomasNaoPrendeOArquivo()
+        Dim Idiomas = IO.File.ReadAllBytes("idiomas.txt")
+        Try
+            IO.File.WriteAllText("idiomas.txt", Chr(34) & "mnuEncerrar" & Chr(34) & "," & Chr(34) & "Encerrar" & Chr(34) & vbCrLf)
+            Assert.ThrowsAny(Of Exception)(Function() ObtemMensagemIdioma("mnuEncerrar", 3))
+            IO.File.WriteAllBytes("idiomas.txt", Idiomas)
+            Assert.Equal("Exit Power NT", ObtemMensagemIdioma("mnuEncerrar", 3))
+        Finally
+            IO.File.WriteAllBytes("idiomas.txt", Idiomas)
+            FileClose(2)
+        End Try
+    End Sub
+
 End Class
