@@ -109,7 +109,7 @@ Public Class TesteComunicacao
                 Assert.Equal(Caso(3), GetSetting("Power NT", "Configuracoes", "PortaSerial", ""))
             Finally
                 Encerra(Monitor)
-                If Outro IsNot Nothing Then Outro.Kill() : Outro.WaitForExit()
+                If Outro IsNot Nothing Then ParaNobreak(Outro)
                 ParaNobreak(Nobreak)
             End Try
         Next
