@@ -4,6 +4,8 @@ Imports System.Security.Permissions 'necessário ao declarar uma função ou sub
 Imports System.Data 'necessário para utilização dos elementos de acesso a banco de dados
 Imports System.Data.OleDb 'necessário para utilização dos elementos de acesso a banco de dados
 Imports System.IO.Ports 'necessário para acessar a COM
+Imports System.Drawing.Text
+Imports System.Windows.Forms.VisualStyles
 
 #End Region 'Imports
 
