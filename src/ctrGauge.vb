@@ -175,8 +175,8 @@ Public Class ctrGauge
         End If
 
         Dim recFundo As New RectangleF(0, 0, Me.Width - 1I, Me.Height - 1I)
-        Dim backBroush As New SolidBrush(varCorFundo)
-        g.FillRectangle(backBroush, recFundo)
+        Dim backBrush As New SolidBrush(varCorFundo)
+        g.FillRectangle(backBrush, recFundo)
 
         Dim penBorda As New Pen(varCorBorda, 3)
         Dim rec As New Rectangle(0, 0, Me.Width - 1, Me.Height - 1)

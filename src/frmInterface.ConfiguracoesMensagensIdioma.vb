@@ -12,7 +12,7 @@ Partial Public Class frmInterface
     ''' <summary>
     ''' Any edit to the mail settings marks the settings panel as changed until it is applied.
     ''' </summary>
-    Private Sub txtPortaSMTP_TexxtChanged() Handles txtPortaSMTP.TextChanged
+    Private Sub txtPortaSMTP_TextChanged() Handles txtPortaSMTP.TextChanged
         btnConfiguracoesAplicar.Enabled = True
     End Sub
 
@@ -21,10 +21,6 @@ Partial Public Class frmInterface
     End Sub
 
     Private Sub txtSenha_TextChanged() Handles txtSenha.TextChanged
-        btnConfiguracoesAplicar.Enabled = True
-    End Sub
-
-    Private Sub txtPortaSMTP_TextChanged() 
         btnConfiguracoesAplicar.Enabled = True
     End Sub
 
@@ -44,7 +40,7 @@ Partial Public Class frmInterface
 
         ' Enter (character 13) moves focus to the next control like Tab. Marking it handled keeps
         ' the radio button from processing the keystroke itself.
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If
@@ -61,7 +57,7 @@ Partial Public Class frmInterface
 
     Private Sub rbtTrueSerial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rbtComunicacaoTrueSerial.KeyPress
 
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If
@@ -78,7 +74,7 @@ Partial Public Class frmInterface
 
     Private Sub rbtStandard_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rbtComunicacaoStandard.KeyPress
 
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If
@@ -93,7 +89,7 @@ Partial Public Class frmInterface
 
     Private Sub rbtHibernar_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rbtFinalHibernar.KeyPress
 
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If
@@ -109,7 +105,7 @@ Partial Public Class frmInterface
 
     Private Sub rbtDesligar_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rbtFinalDesligar.KeyPress
 
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If
@@ -124,7 +120,7 @@ Partial Public Class frmInterface
 
     Private Sub rbtIdiomaPortugues_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rbtIdiomaPortugues.KeyPress
 
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If
@@ -141,7 +137,7 @@ Partial Public Class frmInterface
 
     Private Sub rbtIdiomaSpanol_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rbtIdiomaSpanol.KeyPress
 
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If
@@ -157,7 +153,7 @@ Partial Public Class frmInterface
 
     Private Sub rbtIdiomaEnglish_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rbtIdiomaEnglish.KeyPress
 
-        If (Asc(e.KeyChar)  = 13) then 'TECLA ENTER
+        If (Asc(e.KeyChar)  = Keys.Enter) then 'TECLA ENTER
             SendKeys.Send("{TAB}")
             e.Handled = true
         End If

@@ -913,8 +913,6 @@ Public Class frmMonitor
 
         IdiomaPortugues1Spanol2English3 = LeConfigLong("Configuracoes", "IdiomaPortugues1Spanol2English3", 1)
 
-        IdiomaPortugues1Spanol2English3 = IdiomaPortugues1Spanol2English3
-
         Remetente = LeConfigString("Configuracoes", "Remetente", "")
         Destinatario = LeConfigString("Configuracoes", "Destinatario", "")
         Cabecalho = LeConfigString("Configuracoes", "Cabecalho", "")

@@ -11,8 +11,7 @@ Module modFuncoes
             Dim ItemIcone As New ListaIcones
             ItemIcone.Indice = i
             ' Every image in the list must be a Bitmap, or this CType conversion throws.
-            Dim oIcone As Icon = Icon.FromHandle(CType(ListaImagens.Images.Item(i), Bitmap).GetHicon())
-            ItemIcone.Icone = oIcone
+            ItemIcone.Icone = Icon.FromHandle(CType(ListaImagens.Images.Item(i), Bitmap).GetHicon())
             Lista.Add(ItemIcone)
         Next
         Return Lista
