@@ -35,13 +35,13 @@ Public Class ctrTextBoxData
             Case 2
                 ' After Backspace no slash is added back, or the user could never delete the
                 ' slash.
-                txtData.Text = Mid(Texto, 1, 2) & IIf(UltimaTecla <> 8, "/", "")
+                txtData.Text = Mid(Texto, 1, 2) & IIf(UltimaTecla <> Keys.Back, "/", "")
                 SelectionStart = SelectionStart + 1
             Case 3
                 txtData.Text = Mid(Texto, 1, 2) & "/" & Mid(Texto, 3, Len(SoNum(Texto)) - 2)
                 SelectionStart = SelectionStart + 1
             Case 4
-                txtData.Text = Mid(Texto, 1, 2) & "/" & Mid(Texto, 3, 2) & IIf(UltimaTecla <> 8, "/", "")
+                txtData.Text = Mid(Texto, 1, 2) & "/" & Mid(Texto, 3, 2) & IIf(UltimaTecla <> Keys.Back, "/", "")
                 SelectionStart = SelectionStart + 1
             Case 5 To 8
                 txtData.Text = Mid(Texto, 1, 2) & "/" & Mid(Texto, 3, 2) & "/" & Mid(Texto, 5, Len(Texto - 4))
@@ -56,7 +56,7 @@ Public Class ctrTextBoxData
 
     Private Sub txtData_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtData.KeyPress
         ' Enter acts as Tab. Handled stops the key from reaching the box.
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If

@@ -27,7 +27,7 @@ Public Class ctrTextBoxHora
                 SelectionStart = SelectionStart + 1
             ' After Backspace no colon is added back, so it can be deleted.
             Case 2
-                TextBox1.Text = Mid(Texto, 1, 2) & IIf(UltimaTecla <> 8, ":", "")
+                TextBox1.Text = Mid(Texto, 1, 2) & IIf(UltimaTecla <> Keys.Back, ":", "")
                 SelectionStart = SelectionStart + 1
             Case 3
                 TextBox1.Text = Mid(Texto, 1, 2) & ":" & Mid(Texto, 3, Len(SoNum(Texto)) - 2)
@@ -52,7 +52,7 @@ Public Class ctrTextBoxHora
         If (Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57) And Asc(e.KeyChar) <> 8 Then e.Handled = True
 
         ' Enter acts as Tab. Handled stops the key from reaching the box.
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If

@@ -23,7 +23,7 @@ Public Class ctrTextBoxLong
         If (Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57) And Asc(e.KeyChar) <> 8 Then e.Handled = True
 
         ' Enter acts as Tab. Handled stops the key from reaching the box.
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If

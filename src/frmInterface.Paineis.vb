@@ -412,7 +412,7 @@ Partial Public Class frmInterface
     ''' buttons and enables only the cancel button.
     ''' </summary>
     Private Sub btnTeste10s_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTeste10s.Click
-        EnviaComando("T" & Chr(13))
+        EnviaComando("T" & vbCr)
         btnTeste10s.Enabled = False
         btnTesteBateriaBaixa.Enabled = False
         btnTesteNMin.Enabled = False
@@ -420,7 +420,7 @@ Partial Public Class frmInterface
     End Sub
 
     Private Sub btnTesteBateriaBaixa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTesteBateriaBaixa.Click
-        EnviaComando("TL" & Chr(13))
+        EnviaComando("TL" & vbCr)
         btnTeste10s.Enabled = False
         btnTesteBateriaBaixa.Enabled = False
         btnTesteNMin.Enabled = False
@@ -432,7 +432,7 @@ Partial Public Class frmInterface
         ' and keeping the right two characters always gives two digits: 5 becomes "T05" and 12
         ' becomes "T12". A value of 100 or more keeps only its last two digits, so 120 is sent as
         ' "T20".
-        EnviaComando("T" & Microsoft.VisualBasic.Right("00" & Str(nudTestarNMin.Value).Trim, 2) & Chr(13))
+        EnviaComando("T" & Microsoft.VisualBasic.Right("00" & Str(nudTestarNMin.Value).Trim, 2) & vbCr)
         btnTeste10s.Enabled = False
         btnTesteBateriaBaixa.Enabled = False
         btnTesteNMin.Enabled = False
@@ -440,27 +440,27 @@ Partial Public Class frmInterface
     End Sub
 
     Private Sub btnLigarDesligarBeep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLigarDesligarBeep.Click
-        EnviaComando("Q" & Chr(13))
+        EnviaComando("Q" & vbCr)
     End Sub
 
     Private Sub btnShutdownMin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The same two-digit padding as the minute test, without the Trim step mattering because
         ' ToString adds no leading space. A value of 3 is sent as "S03" followed by a carriage
         ' return.
-        EnviaComando("S" & Microsoft.VisualBasic.Right("00" & DesligamentoNobreak.ToString.Trim, 2) & Chr(13))
+        EnviaComando("S" & Microsoft.VisualBasic.Right("00" & DesligamentoNobreak.ToString.Trim, 2) & vbCr)
     End Sub
 
     Private Sub btnShutdownRetorno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        EnviaComando("S01R0001" & Chr(13))
+        EnviaComando("S01R0001" & vbCr)
     End Sub
 
     Private Sub btnCancelaShutdown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        EnviaComando("C" & Chr(13))
+        EnviaComando("C" & vbCr)
     End Sub
 
     Private Sub btnCancelaTestes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelaTestes.Click
         ' "CT" cancels a test, while "C" on its own is the shutdown cancel.
-        EnviaComando("CT" & Chr(13))
+        EnviaComando("CT" & vbCr)
     End Sub
 
     ''' <summary>
@@ -557,37 +557,37 @@ Partial Public Class frmInterface
 
                         ' Event codes 1 to 11 each have their own include flag. A code outside
                         ' that range passes every type filter.
-                        If Not RelatoriosFiltroComunicacaoOk And StatusRelatorioEvento = 1 Then
+                        If Not RelatoriosFiltroComunicacaoOk And StatusRelatorioEvento = EventosEnum.ComunicacaoOK Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroFalhaComunicacao And StatusRelatorioEvento = 2 Then
+                        If Not RelatoriosFiltroFalhaComunicacao And StatusRelatorioEvento = EventosEnum.FalhaComunicacao Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroRedeOk And StatusRelatorioEvento = 3 Then
+                        If Not RelatoriosFiltroRedeOk And StatusRelatorioEvento = EventosEnum.RedeOK Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroFalhaRede And StatusRelatorioEvento = 4 Then
+                        If Not RelatoriosFiltroFalhaRede And StatusRelatorioEvento = EventosEnum.FalhaRede Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroBateriaOk And StatusRelatorioEvento = 5 Then
+                        If Not RelatoriosFiltroBateriaOk And StatusRelatorioEvento = EventosEnum.BateriaOK Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroBateriaBaixa And StatusRelatorioEvento = 6 Then
+                        If Not RelatoriosFiltroBateriaBaixa And StatusRelatorioEvento = EventosEnum.BateriaBaixa Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroDesligamentoSistema And StatusRelatorioEvento = 7 Then
+                        If Not RelatoriosFiltroDesligamentoSistema And StatusRelatorioEvento = EventosEnum.DesligamentoSistema Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroHibernacaoSistema And StatusRelatorioEvento = 8 Then
+                        If Not RelatoriosFiltroHibernacaoSistema And StatusRelatorioEvento = EventosEnum.HibernacaoSistema Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroRetornoSistema And StatusRelatorioEvento = 9 Then
+                        If Not RelatoriosFiltroRetornoSistema And StatusRelatorioEvento = EventosEnum.RetornoSistema Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroTesteSolicitado And StatusRelatorioEvento = 10 Then
+                        If Not RelatoriosFiltroTesteSolicitado And StatusRelatorioEvento = EventosEnum.TesteSolicitado Then
                             blnLinhaAtendeAoFiltro = False
                         End If
-                        If Not RelatoriosFiltroRetornoTeste And StatusRelatorioEvento = 11 Then
+                        If Not RelatoriosFiltroRetornoTeste And StatusRelatorioEvento = EventosEnum.RetornoTeste Then
                             blnLinhaAtendeAoFiltro = False
                         End If
 

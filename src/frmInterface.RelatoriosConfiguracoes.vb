@@ -205,19 +205,19 @@ Partial Public Class frmInterface
     Private Function DescricaoEvento(ByVal Evento As Integer) As String
         'DETERMINA FUNCAO DE CADA NUMERO NO RELATORIO
         Select Case Evento
-            Case 1 : DescricaoEvento = ObtemMensagemIdioma("labComunicacaoOk", IdiomaPortugues1Spanol2English3)
-            Case 2 : DescricaoEvento = ObtemMensagemIdioma("labFalhaComunicacao", IdiomaPortugues1Spanol2English3)
-            Case 3 : DescricaoEvento = ObtemMensagemIdioma("labRedeOk", IdiomaPortugues1Spanol2English3)
-            Case 4 : DescricaoEvento = ObtemMensagemIdioma("labFalhaRede", IdiomaPortugues1Spanol2English3)
-            Case 5 : DescricaoEvento = ObtemMensagemIdioma("labBateriaOk", IdiomaPortugues1Spanol2English3)
-            Case 6 : DescricaoEvento = ObtemMensagemIdioma("labBateriaBaixa", IdiomaPortugues1Spanol2English3)
-            Case 7 : DescricaoEvento = ObtemMensagemIdioma("labDesligamentoSistema", IdiomaPortugues1Spanol2English3)
-            Case 8 : DescricaoEvento = ObtemMensagemIdioma("labHibernacaoSistema", IdiomaPortugues1Spanol2English3)
-            Case 9 : DescricaoEvento = ObtemMensagemIdioma("labRetornoSistema", IdiomaPortugues1Spanol2English3)
-            Case 10 : DescricaoEvento = ObtemMensagemIdioma("labTesteSolicitado", IdiomaPortugues1Spanol2English3)
-            Case 11 : DescricaoEvento = ObtemMensagemIdioma("labRetornoTeste", IdiomaPortugues1Spanol2English3)
-            Case 12 : DescricaoEvento = ObtemMensagemIdioma("labBypass", IdiomaPortugues1Spanol2English3)
-            Case 13 : DescricaoEvento = ObtemMensagemIdioma("labAnormalidade", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.ComunicacaoOK : DescricaoEvento = ObtemMensagemIdioma("labComunicacaoOk", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.FalhaComunicacao : DescricaoEvento = ObtemMensagemIdioma("labFalhaComunicacao", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.RedeOK : DescricaoEvento = ObtemMensagemIdioma("labRedeOk", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.FalhaRede : DescricaoEvento = ObtemMensagemIdioma("labFalhaRede", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.BateriaOK : DescricaoEvento = ObtemMensagemIdioma("labBateriaOk", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.BateriaBaixa : DescricaoEvento = ObtemMensagemIdioma("labBateriaBaixa", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.DesligamentoSistema : DescricaoEvento = ObtemMensagemIdioma("labDesligamentoSistema", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.HibernacaoSistema : DescricaoEvento = ObtemMensagemIdioma("labHibernacaoSistema", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.RetornoSistema : DescricaoEvento = ObtemMensagemIdioma("labRetornoSistema", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.TesteSolicitado : DescricaoEvento = ObtemMensagemIdioma("labTesteSolicitado", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.RetornoTeste : DescricaoEvento = ObtemMensagemIdioma("labRetornoTeste", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.Bypass : DescricaoEvento = ObtemMensagemIdioma("labBypass", IdiomaPortugues1Spanol2English3)
+            Case EventosEnum.Anormalidade : DescricaoEvento = ObtemMensagemIdioma("labAnormalidade", IdiomaPortugues1Spanol2English3)
         End Select
     End Function
 

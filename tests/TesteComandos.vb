@@ -1,5 +1,5 @@
 ''' <summary>
-''' J12: the Comandos panel sends its commands to the UPS simulator and follows the state it
+''' The Comandos panel sends its commands to the UPS simulator and follows the state it
 ''' reports.
 ''' </summary>
 Public Class TesteComandos

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J2, J3, J4 and J10: the three ways frmMonitor talks to the UPS simulator, Detectar, and the
+''' The three ways frmMonitor talks to the UPS simulator, Detectar, and the
 ''' rules the readings rest on.
 ''' </summary>
 Public Class TesteComunicacao

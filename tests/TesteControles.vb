@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports System.Threading
 
 ''' <summary>
-''' J19: the masks and values of the text box controls.
+''' The masks and values of the text box controls.
 ''' </summary>
 Public Class TesteControles
 

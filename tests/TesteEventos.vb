@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' J5 and J6: events and their notices, and the automatic shutdown, with the UPS simulator, the
+''' Events and their notices, and the automatic shutdown, with the UPS simulator, the
 ''' NET/MSG and Windows API stand-ins and a real SMTP server.
 ''' </summary>
 Public Class TesteEventos

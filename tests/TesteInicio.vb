@@ -1,5 +1,5 @@
 ''' <summary>
-''' J1: the first start asks for the language and stores it; later starts use it.
+''' The first start asks for the language and stores it; later starts use it.
 ''' </summary>
 Public Class TesteInicio
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J7 and J16: the window that the tray menu opens, its panels and its languages.
+''' The window that the tray menu opens, its panels and its languages.
 ''' </summary>
 Public Class TesteInterface
 

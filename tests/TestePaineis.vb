@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 
 ''' <summary>
-''' J8, J9, J11, J13, J14, J15, J17 and J18: the panels of the window frmMonitor opens.
+''' The panels of the window frmMonitor opens.
 ''' </summary>
 Public Class TestePaineis
 
