@@ -300,7 +300,7 @@ Partial Public Class frmInterface
     ''' </summary>
     Public Sub AtualizaBarraDeStatus()
 
-        Dim ListaDeIcones As New ListaIcones
+        Dim ListaDeIcones As ListaIcones
 
         If StatusComunicacaoOk Then
             pnlConectado.Text = ObtemMensagemIdioma("msgConectado", IdiomaPortugues1Spanol2English3)

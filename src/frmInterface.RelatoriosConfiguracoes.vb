@@ -328,17 +328,17 @@ Partial Public Class frmInterface
     ''' </summary>
     Private Sub btnConfiguracoesAplicar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConfiguracoesAplicar.Click
         'EVENTO - SALVA VALORES NO ARQUIVO DE CONFIGURACAO, ATUALIZA VARIAVEIS GLOBAIS E ATIVA LEITURAS DA SERIAL
-        Dim temp As Integer
+        Dim TipoComunicacao As Integer
 
         'SALVA E APLICA VALORES DE COMUNICACAO
-        If rbtComunicacaoUSB.Checked Then temp = 0
-        If rbtComunicacaoTrueSerial.Checked Then temp = 1
-        If rbtComunicacaoStandard.Checked Then temp = 2
-        GravaConfigLong("Configuracoes", "USB0TrueSerial1Standard2", temp)
+        If rbtComunicacaoUSB.Checked Then TipoComunicacao = 0
+        If rbtComunicacaoTrueSerial.Checked Then TipoComunicacao = 1
+        If rbtComunicacaoStandard.Checked Then TipoComunicacao = 2
+        GravaConfigLong("Configuracoes", "USB0TrueSerial1Standard2", TipoComunicacao)
         ' USB0TrueSerial1Standard2 and PortaSerial still hold the previously applied values here,
         ' so the port on frmMon is closed only when the connection type or port number actually
         ' changes.
-        If temp <> USB0TrueSerial1Standard2 Then frmMon.serPrincipal.Close()
+        If TipoComunicacao <> USB0TrueSerial1Standard2 Then frmMon.serPrincipal.Close()
         ' Val reads the leading number and ignores the rest: "3" gives 3, "12ab" gives 12, and ""
         ' or "abc" gives 0. The same applies to the delay boxes below.
         GravaConfigLong("Configuracoes", "PortaSerial", Val(txtPortaSerial.Text))
@@ -356,7 +356,6 @@ Partial Public Class frmInterface
         GravaConfigBoolean("Configuracoes", "AtivarEmail", chkAtivarEmail.Checked)
         GravaConfigBoolean("Configuracoes", "EnviarMensagens", chkEnviarMensagens.Checked)
         GravaConfigString("Configuracoes", "Computador", txtComputador.Text)
-        Dim hibernar As Boolean
         Dim idioma As Integer
         Dim regKey As RegistryKey
         ' Opened read-only to check the current state; a writable key is opened only when an entry
@@ -386,8 +385,7 @@ Partial Public Class frmInterface
         End If
 
         'SALVA E APLICA PREFERENCIAS DO USUARIO - SE SELECIONADO O DE DESLIGAMENTO, INCLUI IDIOMA
-        If rbtFinalHibernar.Checked Then hibernar = True Else hibernar = False
-        GravaConfigBoolean("Configuracoes", "HibernarTrueDesligarFalse", hibernar)
+        GravaConfigBoolean("Configuracoes", "HibernarTrueDesligarFalse", rbtFinalHibernar.Checked)
         If rbtIdiomaPortugues.Checked Then idioma = 1
         If rbtIdiomaSpanol.Checked Then idioma = 2
         If rbtIdiomaEnglish.Checked Then idioma = 3

@@ -425,14 +425,14 @@ Public Class frmMonitor
         If (Mid(Texto, 29, 2) <> "@@") And (Mid(Texto, 32, 1) <> "@") Then TensaoBateria = Val(Mid(Texto, 29, 2)) + Val(Mid(Texto, 32, 1)) / 10 Else TensaoBateria = -1
         If (Mid(Texto, 34, 2) <> "@@") And (Mid(Texto, 37, 1) <> "@") Then Temperatura = Val(Mid(Texto, 34, 2)) + Val(Mid(Texto, 37, 1)) / 10 Else Temperatura = -1
 
-        StatusUtilityFail = IIf(Mid(Texto, 39, 1) = "1", True, False)
-        StatusBateriaBaixa = IIf(Mid(Texto, 40, 1) = "1", True, False)
-        StatusBypassBoostBuckActive = IIf(Mid(Texto, 41, 1) = "1", True, False)
-        StatusFalhaUPS = IIf(Mid(Texto, 42, 1) = "1", True, False)
-        StatusUPSStandBy = IIf(Mid(Texto, 43, 1) = "1", True, False)
-        StatusTesteEmProgresso = IIf(Mid(Texto, 44, 1) = "1", True, False)
-        StatusShutdownAtivo = IIf(Mid(Texto, 45, 1) = "1", True, False)
-        StatusBeepLigado = IIf(Mid(Texto, 46, 1) = "1", True, False)
+        StatusUtilityFail = (Mid(Texto, 39, 1) = "1")
+        StatusBateriaBaixa = (Mid(Texto, 40, 1) = "1")
+        StatusBypassBoostBuckActive = (Mid(Texto, 41, 1) = "1")
+        StatusFalhaUPS = (Mid(Texto, 42, 1) = "1")
+        StatusUPSStandBy = (Mid(Texto, 43, 1) = "1")
+        StatusTesteEmProgresso = (Mid(Texto, 44, 1) = "1")
+        StatusShutdownAtivo = (Mid(Texto, 45, 1) = "1")
+        StatusBeepLigado = (Mid(Texto, 46, 1) = "1")
 
     End Sub
 
@@ -1108,8 +1108,6 @@ Public Class frmMonitor
     Public Sub frmPopUpMensagem_TempoEsgotado() Handles frmPopUpMensagem1.TempoEsgotado
 
         CountPopUp = 0
-
-        If CountPopUp < 0 Then CountPopUp = 0
 
     End Sub
 
