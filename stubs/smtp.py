@@ -2,7 +2,7 @@
 """Not a stand-in: starts aiosmtpd, the SMTP server of Debian's python3-aiosmtpd package, on
 127.0.0.1 so that Power NT's e-mails can be sent and read here. Each message received is written
 to $POWERNT_STATE/email/<n>.eml. With a user and password, the server offers AUTH LOGIN/PLAIN
-(without TLS, on loopback only) and accepts only that pair.
+(without TLS, on loopback only) and accepts only that pair; any other gets the 535 reply.
 
   /usr/bin/python3 stubs/smtp.py PORT [USER PASSWORD]
 """
@@ -27,7 +27,7 @@ class Caixa:
 def confere(usuario, senha):
     def autentica(server, session, envelope, mechanism, auth_data):
         ok = auth_data.login.decode() == usuario and auth_data.password.decode() == senha
-        return AuthResult(success=ok)
+        return AuthResult(success=ok, handled=False)
     return autentica
 
 

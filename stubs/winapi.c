@@ -123,7 +123,8 @@ long SetSuspendState(long hibernate, long force, long wakeup) {
 
 /* ---- kernel32 CreateFileA ----
  * Mono's FileStream accepts only handles that Mono opened itself, so the path is opened through
- * the runtime's own System.IO.File.Open and its handle is taken over from the FileStream. */
+ * the runtime's own System.IO.File.Open, with the caller's share mode, and its handle is taken over
+ * from the FileStream. */
 typedef void *(*mono_fn)();
 static char hid_fds[1024];
 static char *hid_paths[1024];
@@ -135,14 +136,15 @@ static void *invoke(void *method, void *obj, void **args) {
     return exc ? NULL : ret;
 }
 
-static intptr_t open_through_mono(const char *path, int access) {
+static intptr_t open_through_mono(const char *path, int access, int share) {
     void *corlib = MONO(mono_get_corlib)();
     if (!corlib) return -1;
     void *file = MONO(mono_class_from_name)(corlib, "System.IO", "File");
-    void *open = MONO(mono_class_get_method_from_name)(file, "Open", 3);
+    void *open = MONO(mono_class_get_method_from_name)(file, "Open", 4);
     int mode = 3; /* FileMode.Open */
     int fileAccess = (access & 0x40000000) ? ((access & 0x80000000) ? 3 : 2) : 1; /* ReadWrite, Write, Read */
-    void *args[3] = {MONO(mono_string_new)(MONO(mono_domain_get)(), path), &mode, &fileAccess};
+    share &= 7; /* FILE_SHARE_READ, _WRITE and _DELETE have FileShare's values */
+    void *args[4] = {MONO(mono_string_new)(MONO(mono_domain_get)(), path), &mode, &fileAccess, &share};
     void *stream = invoke(open, NULL, args);
     if (!stream) return -1;
     void *handle = invoke(MONO(mono_class_get_method_from_name)(MONO(mono_object_get_class)(stream), "get_SafeFileHandle", 0), stream, NULL);
@@ -161,7 +163,7 @@ intptr_t CreateFileA(const char *path, int access, int share, void *security, in
     if (!path) return -1;
     void *stack;
     void *cookie = MONO(mono_threads_enter_gc_unsafe_region)(&stack);
-    intptr_t value = open_through_mono(path, access);
+    intptr_t value = open_through_mono(path, access, share);
     MONO(mono_threads_exit_gc_unsafe_region)(cookie, &stack);
     return value;
 }
